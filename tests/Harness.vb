@@ -12,11 +12,10 @@ Public MustInherit Class Harness
     Implements IDisposable
 
     Private Shared pilote As Control
-    Private ReadOnly serveurs As New List(Of Global.Serveur.Serveur)
-    Private ReadOnly clients As New List(Of Global.Client.Client)
+    Private ReadOnly fenetres As New List(Of Form)
 
-    ' Chaque programme lit son fichier ini dans le dossier de son exe
-    Protected Shared ReadOnly Dossier As String = Path.GetDirectoryName(GetType(Global.Client.Client).Assembly.Location)
+    ' Chaque programme lit son fichier ini dans le dossier de l'exe lancé (ici celui de l'hôte des tests)
+    Protected Shared ReadOnly Dossier As String = Path.GetDirectoryName(If(Assembly.GetEntryAssembly, GetType(Global.Client.Client).Assembly).Location)
 
     Protected Shared Function Sur(Of T)(ByVal f As Func(Of T)) As T
         If pilote Is Nothing Then
@@ -32,7 +31,10 @@ Public MustInherit Class Harness
             fil.Start()
             pret.WaitOne()
         End If
-        Return CType(pilote.Invoke(f), T)
+        ' Un geste qui bloquerait le fil d'interface (une MsgBox qu'on attend) arrête les tests au lieu de les figer
+        Using garde As New Timer(Sub(x) Environment.FailFast("Le fil d'interface ne répond plus"), Nothing, 60000, Timeout.Infinite)
+            Return CType(pilote.Invoke(f), T)
+        End Using
     End Function
 
     Protected Shared Sub Sur(ByVal a As Action)
@@ -50,24 +52,83 @@ Public MustInherit Class Harness
     Protected Shared Sub Attendre(ByVal condition As Func(Of Boolean), ByVal quoi As String, Optional ByVal secondes As Integer = 20)
         Dim fin As DateTime = DateTime.Now.AddSeconds(secondes)
         While Not Sur(condition)
-            If DateTime.Now > fin Then Throw New TimeoutException("Attendu : " & quoi)
+            If DateTime.Now > fin Then Throw New TimeoutException("Attendu : " & quoi & String.Concat(Boites.Select(Function(f) " / MsgBox ouverte : " & TexteDe(f))))
             Thread.Sleep(50)
         End While
     End Sub
 
-    Private Shared Function BoiteOuverte() As Form
-        Return Sur(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "MessageBoxForm" And f.Visible))
+    Private Shared Function TexteDe(ByVal boite As Form) As String
+        Return CStr(boite.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(boite))
     End Function
 
+    Private Shared Function Boites() As Form()
+        Return Sur(Function() Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToArray)
+    End Function
+
+    ' Les MsgBox d'un test précédent dont le fil a été arrêté ne comptent pas
+    Private ReadOnly anciennes As Form() = Boites()
+
+    Private Function BoiteOuverte() As Form
+        Return Boites.FirstOrDefault(Function(f) f.Visible And Not anciennes.Contains(f))
+    End Function
+
+    Private Shared Sub FermerBoites()
+        For Each boite As Form In Boites()
+            boite.BeginInvoke(Sub() boite.DialogResult = DialogResult.Cancel)
+            Dim fin As DateTime = DateTime.Now.AddSeconds(5)
+            While Sur(Function() boite.Visible) And DateTime.Now < fin
+                Thread.Sleep(50)
+            End While
+        Next
+    End Sub
+
     ' Attend la prochaine MsgBox, la ferme par la réponse donnée et rend son texte
-    Protected Shared Function MsgBoxSuivante(Optional ByVal reponse As DialogResult = DialogResult.OK) As String
+    Protected Function MsgBoxSuivante(Optional ByVal reponse As DialogResult = DialogResult.OK) As String
         Attendre(Function() BoiteOuverte() IsNot Nothing, "une MsgBox")
         Dim boite As Form = BoiteOuverte()
-        Dim texte As String = CStr(boite.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(boite))
+        Dim texte As String = TexteDe(boite)
         boite.Invoke(Sub() boite.DialogResult = reponse)
         Attendre(Function() Not boite.Visible, "la fermeture de la MsgBox")
         Return texte
     End Function
+
+    ' Le geste d'un utilisateur : afficher l'onglet du bouton, puis cliquer (sans attendre si une MsgBox s'ouvre)
+    Protected Shared Sub Cliquer(ByVal bouton As Button, Optional ByVal attendre As Boolean = True)
+        Dim geste As Action = Sub()
+                                  Dim parent As Control = bouton.Parent
+                                  While parent IsNot Nothing
+                                      If TypeOf parent Is TabPage Then CType(parent.Parent, TabControl).SelectedTab = CType(parent, TabPage)
+                                      parent = parent.Parent
+                                  End While
+                                  bouton.PerformClick()
+                              End Sub
+        If attendre Then Sur(geste) Else Lancer(geste)
+    End Sub
+
+    ' Lève un évènement d'un contrôle comme le ferait Windows (clic sur une image, touche, lien)
+    Protected Shared Sub Declencher(ByVal controle As Control, ByVal methode As String, ByVal e As EventArgs, Optional ByVal attendre As Boolean = True)
+        Dim geste As Action = Sub() controle.GetType.GetMethod(methode, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(controle, {e})
+        If attendre Then Sur(geste) Else Lancer(geste)
+    End Sub
+
+    ' Dans la boîte de dialogue ouverte par le programme, choisit le dossier ou le fichier donné et la valide
+    ' (de nouveau tant qu'elle reste ouverte : elle peut encore s'initialiser au premier essai)
+    Protected Shared Sub Choisir(ByVal dialogue As CommonDialog, ByVal chemin As String)
+        Dim boite As Func(Of Form) = Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "DialogForm" And f.Visible)
+        Attendre(Function() boite() IsNot Nothing, "une boîte de dialogue")
+        Attendre(Function()
+                     If boite() Is Nothing Then Return True
+                     If TypeOf dialogue Is FolderBrowserDialog Then
+                         CType(dialogue, FolderBrowserDialog).SelectedPath = chemin
+                         boite().DialogResult = DialogResult.OK
+                     Else
+                         Dim etiquette As Label = boite().Controls.OfType(Of Label).First(Function(l) l.Text = "File name:")
+                         boite().Controls.OfType(Of ComboBox).First(Function(c) Math.Abs(c.Top - etiquette.Top) < 10).Text = chemin
+                         boite().Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                     End If
+                     Return False
+                 End Function, "la fermeture de la boîte de dialogue")
+    End Sub
 
     Protected Shared Function PortLibre() As String
         Dim ecoute As New TcpListener(IPAddress.Loopback, 0)
@@ -83,37 +144,41 @@ Public MustInherit Class Harness
         Return chemin
     End Function
 
-    ' Fichier ini écrit avant l'ouverture, pour éviter le dialogue de première utilisation
-    Protected Shared Sub EcrireIni(ByVal nom As String, ByVal ParamArray lignes As String())
-        File.WriteAllLines(Path.Combine(Dossier, nom), lignes)
-    End Sub
+    ' Une fenêtre principale créée et ouverte comme au lancement du programme
+    Protected Function Ouvrir(Of F As {Form, New})() As F
+        Dim fenetre As F = Sur(Function() New F())
+        fenetres.Add(fenetre)
+        Lancer(Sub() fenetre.Show())
+        Return fenetre
+    End Function
 
-    ' Un serveur ouvert comme au lancement du programme, démarré par son bouton
+    Protected Shared Function Ini(ByVal nom As String, ByVal connexion As String()) As String
+        Dim lignes As String() = {"[downloads]", "uploads_path=" & NouveauDossier(), "downloads_path=" & NouveauDossier(), "[connection]"}
+        File.WriteAllLines(Path.Combine(Dossier, nom), lignes.Concat(connexion))
+        Return Path.Combine(Dossier, nom)
+    End Function
+
+    ' Un serveur dont l'ini donne un port libre, démarré par son bouton
     Protected Function NouveauServeur(Optional ByVal mdp As String = "", Optional ByVal demarrer As Boolean = True) As Global.Serveur.Serveur
-        EcrireIni("config_serveur.ini", "[downloads]", "uploads_path=" & NouveauDossier(), "downloads_path=" & NouveauDossier(), "[connection]", "port=" & PortLibre(), "password=" & mdp)
-        Dim serveur As Global.Serveur.Serveur = Sur(Function() New Global.Serveur.Serveur())
-        serveurs.Add(serveur)
-        Sur(Sub() serveur.Show())
+        Ini("config_serveur.ini", {"port=" & PortLibre(), "password=" & mdp})
+        Dim serveur As Global.Serveur.Serveur = Ouvrir(Of Global.Serveur.Serveur)()
         If demarrer Then
-            Sur(Sub() serveur.BT_Start.PerformClick())
+            Cliquer(serveur.BT_Start)
             Attendre(Function() serveur.BT_Start.Text = "Arrêter le serveur", "le démarrage du serveur")
         End If
         Return serveur
     End Function
 
-    ' Un client ouvert comme au lancement du programme, dont l'ini désigne le serveur
+    ' Un client dont l'ini désigne le serveur
     Protected Function NouveauClient(ByVal serveur As Global.Serveur.Serveur, ByVal pseudo As String, Optional ByVal mdp As String = "") As Global.Client.Client
-        EcrireIni("config_client.ini", "[downloads]", "uploads_path=" & NouveauDossier(), "downloads_path=" & NouveauDossier(), "[connection]", "host=127.0.0.1", "port=" & If(serveur Is Nothing, "", Sur(Function() serveur.TB_Port.Text)), "login=" & pseudo, "password=" & mdp)
-        Dim client As Global.Client.Client = Sur(Function() New Global.Client.Client())
-        clients.Add(client)
-        Sur(Sub() client.Show())
-        Return client
+        Ini("config_client.ini", {"host=127.0.0.1", "port=" & Sur(Function() serveur.TB_Port.Text), "login=" & pseudo, "password=" & mdp})
+        Return Ouvrir(Of Global.Client.Client)()
     End Function
 
     ' Un client connecté par son bouton et accepté par le serveur
-    Protected Function ClientConnecte(ByVal serveur As Global.Serveur.Serveur, ByVal pseudo As String) As Global.Client.Client
-        Dim client As Global.Client.Client = NouveauClient(serveur, pseudo)
-        Sur(Sub() client.BT_Connect.PerformClick())
+    Protected Function ClientConnecte(ByVal serveur As Global.Serveur.Serveur, ByVal pseudo As String, Optional ByVal mdp As String = "") As Global.Client.Client
+        Dim client As Global.Client.Client = NouveauClient(serveur, pseudo, mdp)
+        Cliquer(client.BT_Connect)
         Attendre(Function() client.LBX_Logs.Items.Contains("Authentification réussie"), "l'authentification de " & pseudo)
         Attendre(Function() client.LV_Clients.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = pseudo), "la liste des clients chez " & pseudo)
         Return client
@@ -124,23 +189,20 @@ Public MustInherit Class Harness
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        ' Déconnexion et arrêt par les boutons, pour que les fils ne signalent pas d'erreur
-        For Each client As Global.Client.Client In clients
+        ' Les MsgBox d'abord, pour libérer les fils qu'elles bloquent ; puis déconnexion et arrêt par les boutons
+        FermerBoites()
+        For Each client As Global.Client.Client In fenetres.OfType(Of Global.Client.Client)
             Sur(Sub() If client.BT_Connect.Text = "Déconnexion" Then client.BT_Connect.PerformClick())
         Next
-        For Each serveur As Global.Serveur.Serveur In serveurs
+        For Each serveur As Global.Serveur.Serveur In fenetres.OfType(Of Global.Serveur.Serveur)
             Sur(Sub() If serveur.BT_Start.Text = "Arrêter le serveur" Then serveur.BT_Start.PerformClick())
         Next
         Thread.Sleep(300)
-        Sur(Sub()
-                For Each fenetre As Form In Application.OpenForms.Cast(Of Form).ToArray
-                    If fenetre.GetType.Name = "MessageBoxForm" Then
-                        fenetre.Invoke(Sub() fenetre.DialogResult = DialogResult.Cancel)
-                    Else
-                        fenetre.Invoke(Sub() fenetre.Close())
-                    End If
-                Next
-            End Sub)
+        FermerBoites()
+        For Each fenetre As Form In Sur(Function() Application.OpenForms.Cast(Of Form).Where(Function(f) Not f.InvokeRequired).ToArray)
+            Lancer(Sub() fenetre.Close())
+        Next
+        FermerBoites()
     End Sub
 
 End Class

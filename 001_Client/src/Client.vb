@@ -1264,7 +1264,7 @@ Public Class Client
                     'Ici, sous condition, il faudrait encoder les données si on veut lui ajouter un techno de systeme d'integrité ou autre.
                     envoiHeader_info_data = System.Text.Encoding.UTF8.GetBytes(params) 'On décompose les données
                     taille_params = envoiHeader_info_data.Length
-                    receptionInfo = header_type & "|" & taille_params & "|" & params & "|"
+                    receptionInfo = header_type & "|" & taille_params & "|"
                     receptionHeader = normaliser_header(receptionInfo)
                     Dim envoiHeader_info2 As Byte() = System.Text.Encoding.UTF8.GetBytes(receptionHeader) 'On décompose le header
                     Dim combinedBytes As Byte() = envoiHeader_info2.Concat(envoiHeader_info_data).ToArray()

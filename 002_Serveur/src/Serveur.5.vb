@@ -127,11 +127,8 @@ Partial Public Class Serveur
 
                     octets2 = Encoding.UTF8.GetBytes(params)
                     taille_final = octets2.Length
-                    Dim texte As String = params
-                    ' The text appears both in the header and as the payload. A text of about 200
-                    ' bytes or more makes the header exceed taille_header, and normaliser_header
-                    ' then leaves it unpadded.
-                    header = header_type & "|" & taille_final & "|" & texte & "|"
+                    ' The header carries the type and the size; the text is the payload only.
+                    header = header_type & "|" & taille_final & "|"
                     tampon_arrondie = normaliser_header(header)
                     octets = Encoding.UTF8.GetBytes(tampon_arrondie)
                     Dim final_buffer_temp() As Byte = octets.Concat(octets2).ToArray
@@ -146,11 +143,10 @@ Partial Public Class Serveur
                     End If
 
                     ' For redistribution, params is "sender name|text". Both parts go into the
-                    ' header and into the payload.
+                    ' payload; the header carries the type and the size.
                     octets2 = Encoding.UTF8.GetBytes(params)
                     taille_final = octets2.Length
-                    Dim texte As String = params
-                    header = header_type & "|" & taille_final & "|" & texte & "|"
+                    header = header_type & "|" & taille_final & "|"
                     tampon_arrondie = normaliser_header(header)
                     octets = Encoding.UTF8.GetBytes(tampon_arrondie)
                     Dim final_buffer_temp() As Byte = octets.Concat(octets2).ToArray
@@ -470,8 +466,8 @@ Partial Public Class Serveur
 
     ''' <summary>
     ''' Pads the header with "_" until it is at least taille_header UTF-8 bytes. Each "_" is one
-    ''' byte, so a shorter header ends at exactly 223 bytes. For example, "texte|5|salut|" is 14
-    ''' bytes and gets 209 underscores. A header already 223 bytes or longer is returned unchanged.
+    ''' byte, so a shorter header ends at exactly 223 bytes. For example, "texte|5|" is 8
+    ''' bytes and gets 215 underscores. A header already 223 bytes or longer is returned unchanged.
     ''' </summary>
     Public Function normaliser_header(ByVal header As String)
         Dim testheader As String = header.ToString

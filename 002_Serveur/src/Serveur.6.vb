@@ -31,7 +31,7 @@ Partial Public Class Serveur
         ' all callers.
         SyncLock VariableLock
             'sert a savoir si un thread est en cours ou non (si oui, il evite de lancer la fonction)
-            If ((thread_envois(case_num).ThreadState = ThreadState.Running = False) And (thread_envois(case_num).ThreadState = ThreadState.Background = False)) Then
+            If thread_envois(case_num) Is Nothing OrElse Not thread_envois(case_num).IsAlive Then
                 thread_envois(case_num) = New Thread(AddressOf BackgroundThread_envois)
                 thread_envois(case_num).IsBackground = True
                 ' The socket and slot are passed in one array. BackgroundThread_envois reads them
@@ -53,6 +53,7 @@ Partial Public Class Serveur
         ' Each slot keeps its own cursor into the one shared queue, and the loop runs until that
         ' cursor reaches the queue's length. The length is read again on every pass, so tasks
         ' appended while this thread runs are still sent.
+reprise:
         Do While (envoi_en_cours(case_num) < liste_envoi_bis.Length) And (envoi_en_cours(case_num) <> liste_envoi_bis.Length)
             If liste_envoi_bis Is Nothing Then
                 Return
@@ -81,6 +82,13 @@ Partial Public Class Serveur
             End If
 
         Loop
+
+        ' Sous le même verrou que redemarrer_thread_envoi : une tâche ajoutée pendant la fin de la boucle est
+        ' encore envoyée ici ; sinon l'emplacement est libéré et le prochain ajout démarre un nouveau thread.
+        SyncLock VariableLock
+            If envoi_en_cours(case_num) < liste_envoi_bis.Length Then GoTo reprise
+            thread_envois(case_num) = Nothing
+        End SyncLock
 
         'temporiser pour eviter les blocages d'affichage de LB_Logs (thread "pratiquement" droppé et la console du serveur se fige)
         System.Threading.Thread.Sleep(1000)
