@@ -70,6 +70,13 @@ Public Class ChatTests
         Entree(serveur.TB_Message, "fin")
         AttendreChat(alice.TB_Chat_msg, "Serveur : fin")
         Assert.Equal({"alice (vous) : " & long_texte, "alice (vous) : court", "Serveur : " & long_texte, "Serveur : " & long_texte, "Serveur : fin"}, Sur(Function() alice.TB_Chat_msg.Lines))
+        ' Une lettre accentuée coupée entre deux morceaux reçus, et un "|" dans le texte
+        Dim accents As String = "a" & New String("é"c, 200) & "|b"
+        Entree(alice.TB_Message, accents)
+        AttendreChat(serveur.TB_Chat_msg, "alice : " & accents)
+        AttendreChat(bob.TB_Chat_msg, "alice : " & accents)
+        Entree(serveur.TB_Message, accents)
+        AttendreChat(alice.TB_Chat_msg, "Serveur : " & accents)
     End Sub
 
 End Class

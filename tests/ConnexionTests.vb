@@ -17,8 +17,19 @@ Public Class ConnexionTests
         Dim ligne As String() = Sur(Function() serveur.LV_Clients.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text).ToArray)
         Assert.Equal({"alice", "127.0.0.1", My.Computer.Name}, ligne.Take(3))
         Assert.Matches("^(32|64) Bits$", ligne(5))
-        Assert.Equal("alice s'est connecté", Sur(Function() Application.OpenForms.OfType(Of Global.Serveur.Form_Notif).Single.LB_Nom.Text))
+        Assert.Equal("alice s'est connecté", Sur(Function() Ouvertes.OfType(Of Global.Serveur.Form_Notif).Single.LB_Nom.Text))
         Assert.StartsWith("Etat : Connecté au serveur : 127.0.0.1", Sur(Function() client.TSSLB_Status.Text))
+        ' Un client dont l'entête arrive en deux morceaux
+        Dim xml As New IO.StringWriter
+        Call New Xml.Serialization.XmlSerializer(GetType(String())).Serialize(xml, New String() {"bob", "127.0.0.1", "pc", "Linux", "---", "64 Bits", ""})
+        Dim donnees As Byte() = Encoding.UTF8.GetBytes(xml.ToString)
+        Dim entete As Byte() = Encoding.UTF8.GetBytes(("infos_client|" & donnees.Length & "|System.String[]|").PadRight(223, "_"c))
+        Using bob As New Net.Sockets.TcpClient("127.0.0.1", CInt(Sur(Function() serveur.TB_Port.Text)))
+            bob.Client.Send(entete, 100, Net.Sockets.SocketFlags.None)
+            Threading.Thread.Sleep(300)
+            bob.Client.Send(entete.Skip(100).Concat(donnees).ToArray)
+            Attendre(Function() Noms(serveur.LV_Clients).Contains("bob"), "bob, dont l'entête est arrivée en deux morceaux")
+        End Using
     End Sub
 
     <Fact>
@@ -79,11 +90,15 @@ Public Class ConnexionTests
 
     <Fact>
     Public Sub Le_client_se_deconnecte_par_le_meme_bouton()
-        Dim client = ClientConnecte(NouveauServeur(), "alice")
+        Dim serveur = NouveauServeur()
+        Dim client = ClientConnecte(serveur, "alice")
         Cliquer(client.BT_Connect)
         Attendre(Function() client.BT_Connect.Text = "Connexion", "la déconnexion")
         Attendre(Function() client.LBX_Logs.Items.Contains("Vous avez été déconnecté"), "le message de déconnexion")
         Assert.Equal("Etat : Déconnecté", Sur(Function() client.TSSLB_Status.Text))
+        ' Le serveur le retire de ses listes et le signale
+        Attendre(Function() serveur.LV_Clients.Items.Count = 0 And serveur.LV_Clients_light.Items.Count = 0, "le retrait d'alice chez le serveur")
+        Assert.Contains("alice s'est déconnecté", Sur(Function() Ouvertes.OfType(Of Global.Serveur.Form_Notif).Select(Function(f) f.LB_Nom.Text).ToArray))
     End Sub
 
 End Class

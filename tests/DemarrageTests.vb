@@ -13,6 +13,22 @@ Public Class DemarrageTests
         Return dossiers
     End Function
 
+    ' Un ini qui ne peut pas être écrit (un dossier à sa place) : l'erreur est dite une fois, sans redemander les dossiers
+    Private Sub Ini_impossible_a_ecrire(Of F As {Form, New})(ByVal nom As String)
+        Dim chemin As String = Path.Combine(Dossier, nom)
+        File.Delete(chemin)
+        Directory.CreateDirectory(chemin)
+        Try
+            Ouvrir(Of F)()
+            Assert.StartsWith("Vu qu'il s'agit de votre première utilisation", MsgBoxSuivante(DialogResult.No))
+            Assert.Equal("Erreur lors de la sauvegardes des paramètres", MsgBoxSuivante())
+            Threading.Thread.Sleep(1000)
+            Assert.Null(BoiteOuverte())
+        Finally
+            Directory.Delete(chemin)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Premiere_utilisation_du_serveur_avec_les_dossiers_par_defaut()
         File.Delete(Path.Combine(Dossier, "config_serveur.ini"))
@@ -24,6 +40,7 @@ Public Class DemarrageTests
         Assert.Contains("downloads_path=" & dossiers(1), File.ReadAllLines(Path.Combine(Dossier, "config_serveur.ini")))
         Assert.All(dossiers, Sub(d) Assert.True(Directory.Exists(d)))
         Assert.Equal(dossiers(1), Sur(Function() serveur.TB_INI_Dossier_reception.Text))
+        Ini_impossible_a_ecrire(Of Global.Serveur.Serveur)("config_serveur.ini")
     End Sub
 
     <Fact>
@@ -37,6 +54,7 @@ Public Class DemarrageTests
         Assert.Contains("uploads_path=" & dossiers(0), File.ReadAllLines(Path.Combine(Dossier, "config_client.ini")))
         Assert.All(dossiers, Sub(d) Assert.True(Directory.Exists(d)))
         Assert.Equal(dossiers(0), Sur(Function() client.TB_INI_Dossier_envoi.Text))
+        Ini_impossible_a_ecrire(Of Global.Client.Client)("config_client.ini")
     End Sub
 
     <Fact>

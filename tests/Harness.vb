@@ -61,14 +61,23 @@ Public MustInherit Class Harness
         Return CStr(boite.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(boite))
     End Function
 
+    ' Les fenêtres ouvertes, relues si une MsgBox d'un autre fil s'y ajoute pendant la lecture
+    Protected Shared Function Ouvertes() As Form()
+        Try
+            Return Sur(Function() Application.OpenForms.Cast(Of Form).ToArray)
+        Catch ex As InvalidOperationException
+            Return Ouvertes()
+        End Try
+    End Function
+
     Private Shared Function Boites() As Form()
-        Return Sur(Function() Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToArray)
+        Return Ouvertes.Where(Function(f) f.GetType.Name = "MessageBoxForm").ToArray
     End Function
 
     ' Les MsgBox d'un test précédent dont le fil a été arrêté ne comptent pas
     Private ReadOnly anciennes As Form() = Boites()
 
-    Private Function BoiteOuverte() As Form
+    Protected Function BoiteOuverte() As Form
         Return Boites.FirstOrDefault(Function(f) f.Visible And Not anciennes.Contains(f))
     End Function
 
@@ -194,12 +203,19 @@ Public MustInherit Class Harness
         For Each client As Global.Client.Client In fenetres.OfType(Of Global.Client.Client)
             Sur(Sub() If client.BT_Connect.Text = "Déconnexion" Then client.BT_Connect.PerformClick())
         Next
+        ' Chaque serveur retire et signale les clients partis, avant son arrêt et la fermeture des fenêtres
+        For Each serveur As Global.Serveur.Serveur In fenetres.OfType(Of Global.Serveur.Serveur)
+            Dim fin As DateTime = DateTime.Now.AddSeconds(5)
+            While Sur(Function() serveur.LV_Clients.Items.Count > 0) And DateTime.Now < fin
+                Thread.Sleep(50)
+            End While
+        Next
         For Each serveur As Global.Serveur.Serveur In fenetres.OfType(Of Global.Serveur.Serveur)
             Sur(Sub() If serveur.BT_Start.Text = "Arrêter le serveur" Then serveur.BT_Start.PerformClick())
         Next
         Thread.Sleep(300)
         FermerBoites()
-        For Each fenetre As Form In Sur(Function() Application.OpenForms.Cast(Of Form).Where(Function(f) Not f.InvokeRequired).ToArray)
+        For Each fenetre As Form In Sur(Function() Ouvertes.Where(Function(f) Not f.InvokeRequired).ToArray)
             Lancer(Sub() fenetre.Close())
         Next
         FermerBoites()

@@ -84,9 +84,17 @@ Public Class ReglagesTests
         Assert.Equal("Impossible de résoudre le nom de domaine (DNS) spécifié", MsgBoxSuivante())
         Assert.Empty(Sur(Function() client.LBX_Logs.Items))
         Assert.Empty(Noms(serveur.LV_Clients))
+        ' Un port qui n'est pas un nombre : la tentative échoue, le programme reste ouvert
+        Sur(Sub()
+                client.TB_IP.Text = "127.0.0.1"
+                client.TB_Port.Text = "abc"
+            End Sub)
+        Cliquer(client.BT_Connect)
+        Attendre(Function() client.TSSLB_Status.Text = "Etat : Erreur lors de la tentative de connexion", "l'échec de la connexion sur un port invalide")
         ' Par un nom qui se résout, et en retenant les champs de connexion
         Sur(Sub()
                 client.TB_IP.Text = "localhost"
+                client.TB_Port.Text = serveur.TB_Port.Text
                 client.TB_Mdp.Text = "secret"
                 client.CBOX_Souvenir_identifiants.Checked = True
             End Sub)

@@ -54,7 +54,7 @@ Public Class Client
         Else
             'Erreur : Fichier inexistant
         End If
-        Return False
+        Return ""
     End Function
 
     Private Sub charger_ini()
@@ -118,7 +118,7 @@ Public Class Client
             End If
             'Et maintenant qu'on a choisi les dossiers, on génère le tout pour générer le fichier de congfig.
             sauvegarder_ini(True)
-            charger_ini()
+            If System.IO.File.Exists(ini_path_fichier_config) Then charger_ini() 'Sans fichier (sauvegarde impossible), on ne redemande pas les dossiers en boucle
         End If
         Me.TB_IP.Text = ini_host
         Me.TB_Port.Text = ini_port
@@ -339,23 +339,23 @@ Public Class Client
 
         Dim ip As IPAddress = IPAddress.Any
         Dim affichage_ip As String = ""
-        'Detection si IPv4 ou nom de domaine (dns) pour proceder aux actions de résolution (si probleme dns, affichage d'un msg d'erreur, puis on ne poursuit pas la connexion)
-        Select Case Me.detection_hote
-            Case "ip_valide"
-                ip = IPAddress.Parse(hote)
-                affichage_ip = hote
-            Case "dns_valide"
-                ip = IPAddress.Parse(Me.resoudre_dns(hote))
-                affichage_ip = hote & " (" & ip.ToString & ")"
-            Case Else
-
-        End Select
-
-        Dim MonEndPoint As IPEndPoint = New IPEndPoint(ip, port)
-
-        Me.MonSocketClient = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
-
         Try
+            'Detection si IPv4 ou nom de domaine (dns) pour proceder aux actions de résolution (si probleme dns, affichage d'un msg d'erreur, puis on ne poursuit pas la connexion)
+            Select Case Me.detection_hote
+                Case "ip_valide"
+                    ip = IPAddress.Parse(hote)
+                    affichage_ip = hote
+                Case "dns_valide"
+                    ip = IPAddress.Parse(Me.resoudre_dns(hote))
+                    affichage_ip = hote & " (" & ip.ToString & ")"
+                Case Else
+
+            End Select
+
+            Dim MonEndPoint As IPEndPoint = New IPEndPoint(ip, port)
+
+            Me.MonSocketClient = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+
             'On connecte Mon Client à notre serveur
             Me.MAJ_Logs("Tentative de connexion au serveur """ & affichage_ip & """ ...")
             Me.MonSocketClient.Connect(MonEndPoint)
@@ -367,7 +367,7 @@ Public Class Client
             Me.Thread_reception = New Thread(AddressOf BackgroundThread_reception)
 
             Me.redemarrer_thread(Me.Thread_reception, "reception")
-            Me.Thread_envoi = New Thread(AddressOf BackgroundThread_envois)
+            If Me.Thread_envoi IsNot Nothing AndAlso Not Me.Thread_envoi.IsAlive Then Me.Thread_envoi = New Thread(AddressOf BackgroundThread_envois) 'Sans remplacer le thread d'envoi déjà lancé
             Me.desactiver_ui(False)
             Me.activer_bt_envoi_fichiers(True)
 
@@ -536,7 +536,7 @@ Public Class Client
         'XML en entrée, converti en tableau de string
         Dim writer As New System.IO.StringWriter()
         Dim reader As New System.IO.StringReader(infos_client_xml)
-        Dim deserialiseur As New System.Xml.Serialization.XmlSerializer(System.Type.GetType(sys_type))
+        Dim deserialiseur As New System.Xml.Serialization.XmlSerializer(GetType(String()))
         Dim tableau_infos_client() As String = deserialiseur.Deserialize(reader)
         reader.Close()
         Return tableau_infos_client
@@ -802,18 +802,27 @@ Public Class Client
         Dim compteur_reception As Integer = 0
         Dim Controle_header_utf8 As Boolean = True
 
+        Dim FileDestination As FileStream = Nothing
+        'Décodeur UTF-8 de la réception : un caractère coupé entre deux morceaux reçus est gardé pour le morceau suivant
+        Dim decodeur As Decoder = System.Text.Encoding.UTF8.GetDecoder()
+
         Try
 
 
-            Dim FileDestination As FileStream = Nothing
             Dim taille_fichier_lecture As Integer = 0
 
             'On boucle tant que la connexion est active. Le serveur nous déconnecte (ferme la connexion) quand le transfert est terminé.
             While (check_connexion_ok = True And MonSocketClient.Connected)
 
                 Dim bytesRead As Integer = MonSocketClient.Receive(receptionHeader)
+                'Le header peut arriver en plusieurs morceaux : on attend tous ses octets avant de le lire
+                While Controle_header_utf8 And bytesRead > 0 And bytesRead < taille_header
+                    Dim suite_header As Integer = MonSocketClient.Receive(receptionHeader, bytesRead, taille_header - bytesRead, SocketFlags.None)
+                    If suite_header = 0 Then bytesRead = 0 Else bytesRead += suite_header
+                End While
                 If bytesRead = 0 Then
-                    'Sort de la boucle !
+                    'Le serveur a fermé la connexion : on se déconnecte et on sort de la boucle !
+                    deconnexion()
                     Exit While
                 End If
 
@@ -944,7 +953,7 @@ Public Class Client
                             data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(receptionHeader, taille_header, taille_fichier_lecture)
                             compteur_reception = compteur_reception + taille_fichier_lecture
                         Else
-                            data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(receptionHeader)
+                            data_recue_utf8 &= decoder_utf8(decodeur, receptionHeader, bytesRead)
                             compteur_reception = compteur_reception + bytesRead
                         End If
 
@@ -971,7 +980,7 @@ Public Class Client
                             data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(receptionHeader, taille_header, taille_fichier_lecture)
                             compteur_reception = compteur_reception + taille_fichier_lecture
                         Else
-                            data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(receptionHeader)
+                            data_recue_utf8 &= decoder_utf8(decodeur, receptionHeader, bytesRead)
                             compteur_reception = compteur_reception + bytesRead
                         End If
 
@@ -995,12 +1004,12 @@ Public Class Client
                             data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(receptionHeader, taille_header, taille_fichier_lecture)
                             compteur_reception = compteur_reception + taille_fichier_lecture
                         Else
-                            data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(receptionHeader)
+                            data_recue_utf8 &= decoder_utf8(decodeur, receptionHeader, bytesRead)
                             compteur_reception = compteur_reception + bytesRead
                         End If
 
                         If compteur_reception = receptionHeader_taille Then 'Si on a lu tout le fichier
-                            Dim split_data_recue() As String = data_recue_utf8.Split("|")
+                            Dim split_data_recue() As String = data_recue_utf8.Split(New Char() {"|"c}, 2) 'Le nom, puis le message entier (qui peut contenir "|")
                             save_chat_msg(split_data_recue(0) & " : " & split_data_recue(1))
                             If debug Then MAJ_Logs("Réception du message redistribué : " & data_recue_utf8)
                         End If
@@ -1021,7 +1030,7 @@ Public Class Client
                             data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(receptionHeader, taille_header, taille_fichier_lecture)
                             compteur_reception = compteur_reception + taille_fichier_lecture
                         Else
-                            data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(receptionHeader)
+                            data_recue_utf8 &= decoder_utf8(decodeur, receptionHeader, bytesRead)
                             compteur_reception = compteur_reception + bytesRead
                         End If
 
@@ -1049,7 +1058,7 @@ Public Class Client
                             data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(receptionHeader, taille_header, taille_fichier_lecture)
                             compteur_reception = compteur_reception + taille_fichier_lecture
                         Else
-                            data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(receptionHeader)
+                            data_recue_utf8 &= decoder_utf8(decodeur, receptionHeader, bytesRead)
                             compteur_reception = compteur_reception + bytesRead
                         End If
 
@@ -1075,7 +1084,7 @@ Public Class Client
                             data_recue_xml &= System.Text.Encoding.UTF8.GetString(receptionHeader, taille_header, taille_fichier_lecture)
                             compteur_reception = compteur_reception + taille_fichier_lecture
                         Else
-                            data_recue_xml &= System.Text.Encoding.UTF8.GetString(receptionHeader)
+                            data_recue_xml &= decoder_utf8(decodeur, receptionHeader, bytesRead)
                             compteur_reception = compteur_reception + bytesRead
                         End If
 
@@ -1151,7 +1160,7 @@ Public Class Client
             If Me.deconnexion_lancee = False Then 'On vérifie que la déconnexion n'est pas passée ici avant de balancer une msgbox ...
                 Dim msg_erreur As String = ex.Message.ToString
                 If msg_erreur <> "Le thread a été abandonné." Then
-                    If msg_erreur = "Une connexion existante a dû être fermée par l’hôte distant" Then
+                    If msg_erreur = "Une connexion existante a dû être fermée par l’hôte distant" OrElse (TypeOf ex Is SocketException AndAlso CType(ex, SocketException).SocketErrorCode = SocketError.ConnectionReset) Then
                         deconnexion()
                         MsgBox("La connexion au serveur a été perdue")
                     Else
@@ -1159,6 +1168,9 @@ Public Class Client
                     End If
                 End If
             End If
+        Finally
+            'Un fichier en cours de réception est refermé si la connexion s'arrête
+            If FileDestination IsNot Nothing Then FileDestination.Close()
         End Try
 
     End Sub
@@ -1322,6 +1334,13 @@ Public Class Client
         Return nouveau_header_variable
     End Function
 
+    'Décode les octets reçus ; le décodeur garde la fin d'un caractère coupé pour le morceau suivant
+    Private Function decoder_utf8(ByVal decodeur As Decoder, ByVal octets As Byte(), ByVal nombre As Integer) As String
+        Dim caracteres(decodeur.GetCharCount(octets, 0, nombre) - 1) As Char
+        decodeur.GetChars(octets, 0, nombre, caracteres, 0)
+        Return New String(caracteres)
+    End Function
+
     'Fonction permettant d'activer ou désactiver les composants pour envoyet un fichier au serveur
     Private Sub activer_bt_envoi_fichiers(ByVal activer As Boolean)
         If activer = True Then 'Connexion établie
@@ -1344,8 +1363,8 @@ Public Class Client
 
     Private Sub redemarrer_thread_envoi()
         SyncLock VariableLock
-            'On ne course pas l'opération si plusieurs traitements suivent. 
-            If Not (Thread_envoi.ThreadState = System.Threading.ThreadState.Running) And Not (Thread_envoi.ThreadState = System.Threading.ThreadState.Background) Then
+            'On ne course pas l'opération si plusieurs traitements suivent (un thread en vie, même bloqué ou en attente, continue la liste).
+            If Thread_envoi Is Nothing OrElse Not Thread_envoi.IsAlive Then
                 Me.Thread_envoi = New Thread(AddressOf BackgroundThread_envois)
                 Me.Thread_envoi.IsBackground = True
                 Me.Thread_envoi.Start()
@@ -1360,6 +1379,7 @@ Public Class Client
 
     Private Sub BackgroundThread_envois()
 
+reprise:
         While Me.envoi_en_cours < Me.liste_envoi_bis.Length And Me.envoi_en_cours <> Me.liste_envoi_bis.Length
 
             If Me.liste_envoi_bis Is Nothing Then 'Rien à envoyer ? On sort de ce thread immédiatement.
@@ -1378,11 +1398,21 @@ Public Class Client
             End If
 
             If Me.envoi_en_cours < Me.liste_envoi_bis.Length And Me.envoi_en_cours <> Me.liste_envoi_bis.Length Then
-                Dim cible_envoi As envoi = Me.liste_envoi_bis(Me.envoi_en_cours) 'Notre pile pour l'envoi ...
+                Dim cible_envoi As envoi
+                SyncLock VariableLock 'L'élément est lu une fois rempli par programmer_envoi
+                    cible_envoi = Me.liste_envoi_bis(Me.envoi_en_cours) 'Notre pile pour l'envoi ...
+                End SyncLock
                 envoi_infos(cible_envoi.header_type, cible_envoi.params)
                 Me.envoi_en_cours = Me.envoi_en_cours + 1
             End If
         End While
+
+        'Sous le même verrou que redemarrer_thread_envoi : un envoi ajouté pendant la fin de la boucle part encore ici ;
+        'sinon le thread se libère et le prochain ajout en démarre un nouveau.
+        SyncLock VariableLock
+            If Me.envoi_en_cours < Me.liste_envoi_bis.Length Then GoTo reprise
+            Me.Thread_envoi = Nothing
+        End SyncLock
     End Sub
 
     'La liste d'envois, content pour chaque élément deux variables (type de thread et donnée)
@@ -1394,12 +1424,14 @@ Public Class Client
         If header_type = "donnees" Or header_type = "distrib_donnees" Then
             Me.activer_bt_envoi_fichiers(False) 'On ne veut pas permettre d'envoyer un fichier si un est déjà en cours d'envois
         End If
-        ReDim Preserve liste_envoi_bis(liste_envoi_bis_cptr)
-        Dim nouvel_envoi As New envoi
-        nouvel_envoi.header_type = header_type
-        nouvel_envoi.params = params
-        liste_envoi_bis(liste_envoi_bis_cptr) = nouvel_envoi
-        liste_envoi_bis_cptr = liste_envoi_bis_cptr + 1
+        SyncLock VariableLock 'Les threads de l'interface, de connexion et de réception ajoutent à la même liste
+            ReDim Preserve liste_envoi_bis(liste_envoi_bis_cptr)
+            Dim nouvel_envoi As New envoi
+            nouvel_envoi.header_type = header_type
+            nouvel_envoi.params = params
+            liste_envoi_bis(liste_envoi_bis_cptr) = nouvel_envoi
+            liste_envoi_bis_cptr = liste_envoi_bis_cptr + 1
+        End SyncLock
         redemarrer_thread_envoi()
     End Sub
 

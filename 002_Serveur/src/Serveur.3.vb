@@ -30,7 +30,7 @@ Partial Public Class Serveur
             Next
         End If
 
-        Return False
+        Return ""
     End Function
 
     Private Sub charger_ini()
@@ -89,7 +89,8 @@ Partial Public Class Serveur
                 TB_INI_Dossier_reception.Text = ini_downloads_path_default
             End If
             sauvegarder_ini()
-            charger_ini()
+            ' Sans fichier (sauvegarde impossible), on ne redemande pas les dossiers en boucle
+            If File.Exists(ini_path_fichier_config) Then charger_ini()
         End If
 
         TB_Port.Text = ini_port
@@ -197,6 +198,7 @@ Partial Public Class Serveur
                 Dim message As String
                 message = "Une erreur est survenue lors du démarrage du serveur. Veuillez vérifier que le port souhaité n'est pas déjà utilisé par un autre programme."
                 LBX_Logs.Items.Add(message)
+                If MonSocketServeur IsNot Nothing Then MonSocketServeur.Close() ' le port reste libre pour un nouvel essai
                 MsgBox(message, vbCritical, "Erreur lors du démarrage du serveur")
             End Try
         Else
@@ -214,7 +216,7 @@ Partial Public Class Serveur
             Me.Invoke(MyDelegate)
         Else
             Try
-                If thread_accept.ThreadState = System.Threading.ThreadState.Running Then thread_accept.Abort()
+                If thread_accept.IsAlive Then thread_accept.Abort()
             Catch ex As Exception
             End Try
 
@@ -367,7 +369,7 @@ Partial Public Class Serveur
 
         If Me.InvokeRequired Then
             Dim MyDelegate As Object = New _recup_nom_client_from_LV_via_socket(AddressOf recup_nom_client_from_LV_via_socket)
-            Me.Invoke(MyDelegate, New Object() {socket_client, LV})
+            Return Me.Invoke(MyDelegate, New Object() {socket_client, LV})
         End If
 
         Try

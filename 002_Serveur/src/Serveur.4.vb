@@ -270,6 +270,8 @@ Partial Public Class Serveur
         Dim infos_client_xml As String = Nothing
         Dim header_recu_client As String = Nothing
         Dim premier_paquet As Boolean = True
+        ' Décodeur UTF-8 de la réception : un caractère coupé entre deux morceaux reçus est gardé pour le morceau suivant
+        Dim decodeur As Decoder = Encoding.UTF8.GetDecoder()
 
         Try
 
@@ -282,7 +284,17 @@ Partial Public Class Serveur
 
                 bytesRecus = MonSocketClient.Receive(tampon_reception)
 
-                If bytesRecus = 0 Then Exit Sub ' on quitte si on a rien reçu
+                ' L'entête peut arriver en plusieurs morceaux : on attend tous ses octets avant de le lire
+                While premier_paquet And bytesRecus > 0 And bytesRecus < taille_header
+                    Dim suite_entete As Integer = MonSocketClient.Receive(tampon_reception, bytesRecus, taille_header - bytesRecus, SocketFlags.None)
+                    If suite_entete = 0 Then bytesRecus = 0 Else bytesRecus += suite_entete
+                End While
+
+                If bytesRecus = 0 Then ' le client a fermé la connexion : on le retire, puis on quitte
+                    If client_connecter(MonSocketClient, LV_Clients) Then deconnexion_du_client(MonSocketClient)
+                    supprimer_client(MonSocketClient)
+                    Exit Sub
+                End If
 
                 If premier_paquet = True Then
 
@@ -371,7 +383,7 @@ Partial Public Class Serveur
                         Else
 
                             ' Capture des données "dynamique" partie 2 car sans entête
-                            infos_client_xml += Encoding.UTF8.GetString(tampon_reception)
+                            infos_client_xml += decoder_utf8(decodeur, tampon_reception, bytesRecus)
 
                             total_reception += bytesRecus
                         End If
@@ -405,7 +417,7 @@ Partial Public Class Serveur
                         Else
 
                             ' Capture des données "dynamique" partie 2 car sans entête
-                            message_recu_client += Encoding.UTF8.GetString(tampon_reception)
+                            message_recu_client += decoder_utf8(decodeur, tampon_reception, bytesRecus)
 
                             total_reception += bytesRecus
                         End If
@@ -438,7 +450,7 @@ Partial Public Class Serveur
                         Else
 
                             ' Capture des données "dynamique" partie 2 car sans entête
-                            message_recu_client += Encoding.UTF8.GetString(tampon_reception)
+                            message_recu_client += decoder_utf8(decodeur, tampon_reception, bytesRecus)
 
                             total_reception += bytesRecus
                         End If
@@ -472,7 +484,7 @@ Partial Public Class Serveur
                         Else
 
                             ' Capture des données "dynamique" partie 2 car sans entête
-                            message_recu_client += Encoding.UTF8.GetString(tampon_reception)
+                            message_recu_client += decoder_utf8(decodeur, tampon_reception, bytesRecus)
 
                             total_reception += bytesRecus
                         End If
@@ -537,6 +549,8 @@ Partial Public Class Serveur
         Catch ex As Exception
             If Not arret_lancer Then
                 Dim erreur_recuperer As String = ex.Message.ToString
+                ' Une connexion coupée (par le client ou en route) se reconnaît aussi à son code, quelle que soit la langue du système
+                If TypeOf ex Is SocketException AndAlso {SocketError.ConnectionReset, SocketError.ConnectionAborted}.Contains(CType(ex, SocketException).SocketErrorCode) Then erreur_recuperer = "Une connexion existante a dû être fermée par l’hôte distant"
                 Select Case erreur_recuperer
                     Case "Le thread a été abandonné."
 
@@ -563,9 +577,19 @@ Partial Public Class Serveur
 
             End If
 
+        Finally
+            ' Un fichier en cours de réception est refermé si la connexion s'arrête
+            If FichierAEnvoyer IsNot Nothing Then FichierAEnvoyer.Close()
         End Try
 
     End Sub
+
+    ' Décode les octets reçus ; le décodeur garde la fin d'un caractère coupé pour le morceau suivant
+    Private Function decoder_utf8(ByVal decodeur As Decoder, ByVal octets As Byte(), ByVal nombre As Integer) As String
+        Dim caracteres(decodeur.GetCharCount(octets, 0, nombre) - 1) As Char
+        decodeur.GetChars(octets, 0, nombre, caracteres, 0)
+        Return New String(caracteres)
+    End Function
 
     Private Sub BT_Envoi_Click(sender As System.Object, e As System.EventArgs) Handles BT_Envoi.Click
 

@@ -66,7 +66,10 @@ reprise:
 
             taille_avant = liste_envoi_bis.Length
             If (envoi_en_cours(case_num) < liste_envoi_bis.Length) And (envoi_en_cours(case_num) <> liste_envoi_bis.Length) Then
-                Dim une_tache As envoi = liste_envoi_bis(envoi_en_cours(case_num))
+                Dim une_tache As envoi
+                SyncLock VariableLock ' la tâche est lue une fois remplie par programmer_envoi
+                    une_tache = liste_envoi_bis(envoi_en_cours(case_num))
+                End SyncLock
 
                 ' Every slot's thread walks the whole queue and sends only the tasks queued for
                 ' its own socket. Tasks for other clients are passed over.
@@ -102,19 +105,22 @@ reprise:
             Me.Invoke(New _programmer_envoi(AddressOf programmer_envoi), header_type, params, socket_client, case_num)
         Else
             ' The queue grows by one entry per call and is not shrunk here. This keeps each slot's
-            ' cursor in envoi_en_cours pointing at the same tasks.
-            ReDim Preserve liste_envoi_bis(liste_envoi_bis_cptr)
-            Dim temp_envoi As New envoi
+            ' cursor in envoi_en_cours pointing at the same tasks. The send threads read the new
+            ' entry under the same lock, so never before it is filled.
+            SyncLock VariableLock
+                ReDim Preserve liste_envoi_bis(liste_envoi_bis_cptr)
+                Dim temp_envoi As New envoi
 
-            temp_envoi.header_type = header_type
-            temp_envoi.params = params
-            temp_envoi.socket_client = socket_client
-            ' The client name is stored with the task when it is queued, and the send uses that
-            ' stored name.
-            temp_envoi.nom_client = recup_nom_client_from_LV_via_socket(socket_client, LV_Clients_light)
+                temp_envoi.header_type = header_type
+                temp_envoi.params = params
+                temp_envoi.socket_client = socket_client
+                ' The client name is stored with the task when it is queued, and the send uses that
+                ' stored name.
+                temp_envoi.nom_client = recup_nom_client_from_LV_via_socket(socket_client, LV_Clients_light)
 
-            liste_envoi_bis(liste_envoi_bis_cptr) = temp_envoi
-            liste_envoi_bis_cptr += 1
+                liste_envoi_bis(liste_envoi_bis_cptr) = temp_envoi
+                liste_envoi_bis_cptr += 1
+            End SyncLock
 
             redemarrer_thread_envoi(socket_client, case_num)
         End If
@@ -279,7 +285,9 @@ reprise:
         Dim deja_trouve As Integer = 0
 
         Dim local_id As String = find_interface_id("local")
-        Dim IPs As Object = find_ip_by_interface_id(local_id)
+        Dim IPs As Object = Nothing
+        ' As for the wireless adapter below, "False" from a failed lookup skips the search.
+        If local_id Then IPs = find_ip_by_interface_id(local_id)
 
         If IPs IsNot Nothing Then
             For Each ip As Object In IPs
