@@ -11,17 +11,9 @@ Imports System.Media
 Imports System.Net.NetworkInformation
 Imports System.Management
 Imports System.Security.Cryptography
-Imports Serveur.Protocole
 
 Partial Public Class Serveur
     Inherits System.Windows.Forms.Form
-
-    '___________ Partie Client Lourd __________
-
-#Region "Déclarations => thread envois"
-    'threads
-    'pour enregistrer les infos des envoies en cours
-#End Region
 
 #Region " gestion des threads "
 
