@@ -148,7 +148,7 @@ Partial Public Class Serveur
         End Try
     End Sub
 
-    Private Sub Client_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub Serveur_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         charger_ini()
         TSSSLB_IPv4_serveur.Text = "IPv4(s) / Port du serveur : "
         recup_IPs()
@@ -390,14 +390,14 @@ Partial Public Class Serveur
         If liste_clients.InvokeRequired Then
             Return DirectCast(liste_clients.Invoke(New Func(Of String)(Function() client_existe(pseudo, liste_clients))), String)
         Else
-            Dim différence = False
+            Dim existe = False
 
             For Each elm As ListViewItem In liste_clients.Items
                 If elm.Text = pseudo Then
-                    différence = True
+                    existe = True
                 End If
             Next
-            Return différence
+            Return existe
         End If
     End Function
 

@@ -244,7 +244,7 @@ Partial Public Class Serveur
     Private Delegate Sub _distribution_liste_clients()
     ''' <summary>
     ''' Re-enters itself on the UI thread because it walks LV_Clients.Items. Each item's Tag holds
-    ''' the client socket at index 0 and the name at index 1.
+    ''' the client socket at index 0 and its send slot number at index 1.
     ''' </summary>
     Private Sub distribution_liste_clients()
         If Me.LV_Clients.InvokeRequired Then
@@ -252,8 +252,8 @@ Partial Public Class Serveur
             Me.Invoke(d, New Object() {})
         Else
 
-            For Each client_name As ListViewItem In Me.LV_Clients.Items
-                programmer_envoi("maj_liste_clients", "", client_name.Tag(0), client_name.Tag(1))
+            For Each item_client As ListViewItem In Me.LV_Clients.Items
+                programmer_envoi("maj_liste_clients", "", item_client.Tag(0), item_client.Tag(1))
             Next
 
         End If
@@ -275,14 +275,14 @@ Partial Public Class Serveur
                 save_chat_msg("Serveur : " & texte_recu)
             End If
 
-            For Each client_name As ListViewItem In Me.LV_Clients.Items
+            For Each item_client As ListViewItem In Me.LV_Clients.Items
                 ' IsNot compares references, so only the exact same Socket object is skipped.
-                If client_name.Tag(0) IsNot socket_source Then
+                If item_client.Tag(0) IsNot socket_source Then
 
                     If serveur_source = True Then
-                        programmer_envoi("redistrib_texte", "Serveur|" & texte_recu, client_name.Tag(0), client_name.Tag(1))
+                        programmer_envoi("redistrib_texte", "Serveur|" & texte_recu, item_client.Tag(0), item_client.Tag(1))
                     Else
-                        programmer_envoi("redistrib_texte", recup_nom_client_from_socket(socket_source, Me.LV_Clients) & "|" & texte_recu, client_name.Tag(0), client_name.Tag(1))
+                        programmer_envoi("redistrib_texte", recup_nom_client_from_socket(socket_source, Me.LV_Clients) & "|" & texte_recu, item_client.Tag(0), item_client.Tag(1))
                     End If
 
                 End If
@@ -301,10 +301,10 @@ Partial Public Class Serveur
             Dim d As New _distribution_fichier(AddressOf distribution_fichier)
             Me.Invoke(d, New Object() {socket_source, chemin_fichier, serveur_source})
         Else
-            For Each client_name As ListViewItem In Me.LV_Clients.Items
-                If client_name.Tag(0) IsNot socket_source Then
+            For Each item_client As ListViewItem In Me.LV_Clients.Items
+                If item_client.Tag(0) IsNot socket_source Then
                     If serveur_source = True Then
-                        programmer_envoi("distrib_donnees", "Serveur" & "|" & chemin_fichier, client_name.Tag(0), client_name.Tag(1))
+                        programmer_envoi("distrib_donnees", "Serveur" & "|" & chemin_fichier, item_client.Tag(0), item_client.Tag(1))
                     Else
                         ' This message box sits inside the loop, so it appears once for each other
                         ' client.
@@ -441,21 +441,20 @@ Partial Public Class Serveur
 
     ''' <summary>
     ''' Returns a file name, not a full path, that does not yet exist in ini_downloads_path. For
-    ''' example, if "photo.jpg" and "photo (1).jpg" exist, it returns "photo (2).jpg". mon_extension
-    ''' holds the name without extension and mon_dossier holds the extension.
+    ''' example, if "photo.jpg" and "photo (1).jpg" exist, it returns "photo (2).jpg".
     ''' </summary>
     Private Function renommer_fichier(ByVal nom_fichier As String)
         Dim nom_modifie As String = ""
         Dim mon_compteur As Integer = 1
-        Dim mon_extension As String = System.IO.Path.GetFileNameWithoutExtension(ini_downloads_path & "\" & nom_fichier)
-        Dim mon_dossier As String = System.IO.Path.GetExtension(ini_downloads_path & "\" & nom_fichier)
+        Dim nom_sans_extension As String = System.IO.Path.GetFileNameWithoutExtension(ini_downloads_path & "\" & nom_fichier)
+        Dim extension As String = System.IO.Path.GetExtension(ini_downloads_path & "\" & nom_fichier)
 
         If System.IO.File.Exists(ini_downloads_path & "\" & nom_fichier) Then
             ' Numbering starts at 1 and goes up until a free name is found.
-            While System.IO.File.Exists(ini_downloads_path & "\" & mon_extension & " (" & mon_compteur & ")" & mon_dossier)
+            While System.IO.File.Exists(ini_downloads_path & "\" & nom_sans_extension & " (" & mon_compteur & ")" & extension)
                 mon_compteur = mon_compteur + 1
             End While
-            nom_modifie = mon_extension & " (" & mon_compteur & ")" & mon_dossier
+            nom_modifie = nom_sans_extension & " (" & mon_compteur & ")" & extension
         Else
             nom_modifie = nom_fichier
         End If

@@ -258,7 +258,7 @@ Partial Public Class Serveur
         ' Infos fichier
         Dim nom_du_fichier As String = Nothing
         Dim nom_du_fichier_reception As String = Nothing
-        Dim FichierAEnvoyer As System.IO.FileStream
+        Dim FichierRecu As System.IO.FileStream
         Dim total_reception As Integer = 0
 
         'Infos texte
@@ -324,18 +324,18 @@ Partial Public Class Serveur
 
                             test += 1
                             nom_du_fichier_reception = renommer_fichier(Path.GetFileName(nom_du_fichier))
-                            FichierAEnvoyer = New System.IO.FileStream(ini_downloads_path & "\" & nom_du_fichier_reception, FileMode.Create)
+                            FichierRecu = New System.IO.FileStream(ini_downloads_path & "\" & nom_du_fichier_reception, FileMode.Create)
 
                             Dim taille_premier_paquet_fichier As Integer = bytesRecus - taille_header
 
-                            FichierAEnvoyer.Write(tampon_reception, taille_header, taille_premier_paquet_fichier)
+                            FichierRecu.Write(tampon_reception, taille_header, taille_premier_paquet_fichier)
                             total_reception += taille_premier_paquet_fichier
 
                             save_chat_msg("Réception du fichier " & """" & nom_du_fichier_reception & """" & " (" & detect_appropriate_size(status_body, 2) & ") en cours de : " & recup_nom_client_from_socket(MonSocketClient, LV_Clients_light))
                             MAJ_Logs("Réception du fichier " & """" & nom_du_fichier_reception & """" & " (" & detect_appropriate_size(status_body, 2) & ") en cours de : " & recup_nom_client_from_socket(MonSocketClient, LV_Clients_light))
 
                         Else
-                            FichierAEnvoyer.Write(tampon_reception, 0, bytesRecus)
+                            FichierRecu.Write(tampon_reception, 0, bytesRecus)
                             total_reception += bytesRecus
                         End If
 
@@ -354,7 +354,7 @@ Partial Public Class Serveur
                             MAJ_status_dl(total_reception, status_body)
                             ajouter_pause = 0
 
-                            FichierAEnvoyer.Close()
+                            FichierRecu.Close()
 
                             save_chat_msg("Réception du fichier " & """" & nom_du_fichier_reception & """" & " (" & detect_appropriate_size(status_body, 2) & ") terminée.")
                             MAJ_Logs("Réception du fichier " & """" & nom_du_fichier_reception & """" & " (" & detect_appropriate_size(status_body, 2) & ") terminée.")
@@ -530,7 +530,7 @@ Partial Public Class Serveur
                     ' Un nouveau en tête est arrivé, donc premier_paquet = True pour la prise en charge du nouveau header
                     premier_paquet = True
 
-                    FichierAEnvoyer = Nothing
+                    FichierRecu = Nothing
                     total_reception = 0
                     bytesRecus = 0
                     header_recu_client = ""
@@ -579,7 +579,7 @@ Partial Public Class Serveur
 
         Finally
             ' Un fichier en cours de réception est refermé si la connexion s'arrête
-            If FichierAEnvoyer IsNot Nothing Then FichierAEnvoyer.Close()
+            If FichierRecu IsNot Nothing Then FichierRecu.Close()
         End Try
 
     End Sub
