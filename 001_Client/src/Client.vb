@@ -21,7 +21,7 @@ Public Class Client
     Dim detection_hote As String
     Dim MonSocketClient As Socket
     Dim Thread_connexion As New Thread(AddressOf BackgroundThread_connexion)
-    Dim Thread_deconnexion As New Thread(AddressOf BackgroundThread_connexion)
+    Dim Thread_deconnexion As New Thread(AddressOf BackgroundThread_deconnexion)
     Dim Thread_reception As Thread
     Dim Thread_envoi As Thread
     Dim envoi_en_cours As Integer = 0
@@ -736,10 +736,10 @@ Public Class Client
         End If
     End Sub
 
-    Dim VariableLock2 = New Object()
+    Dim VariableLock_redemarrer_thread = New Object()
 
     Private Sub redemarrer_thread(ByRef thread As Thread, ByVal type_thread As String)
-        SyncLock VariableLock2
+        SyncLock VariableLock_redemarrer_thread
             'On ne culd'sac pas l'opération si plusieurs traitements suivent. 
             If thread Is Nothing Or (thread.ThreadState <> System.Threading.ThreadState.Running And thread.ThreadState <> System.Threading.ThreadState.Background) Then
 
@@ -778,12 +778,12 @@ Public Class Client
         Dim check_connexion_ok As Boolean = True
 
         'On alloue de la mémoire uniquement pour le Header, puisque qu'on sait que pour l'instant, il ne contient que du Utrf8
-        Dim receptionHeader() As Byte = New [Byte](taille_header - 1) {}
+        Dim tampon_reception() As Byte = New [Byte](taille_header - 1) {}
         Dim receptionHeader_type As String = Nothing
         Dim receptionHeader_taille As Integer = 0
-        Dim receptionHeader_latin As String = Nothing
+        Dim receptionHeader_param As String = Nothing
         Dim receptionHeader_utf8 As String = Nothing
-        Dim receptionHeader_xml As String = Nothing
+        Dim receptionHeader_type_tableau As String = Nothing
         Dim data_recue_xml As String = Nothing
         Dim data_recue_utf8 As String = Nothing
         Dim data_recue_latin As String = Nothing
@@ -814,10 +814,10 @@ Public Class Client
             'On boucle tant que la connexion est active. Le serveur nous déconnecte (ferme la connexion) quand le transfert est terminé.
             While (check_connexion_ok = True And MonSocketClient.Connected)
 
-                Dim bytesRead As Integer = MonSocketClient.Receive(receptionHeader)
+                Dim bytesRead As Integer = MonSocketClient.Receive(tampon_reception)
                 'Le header peut arriver en plusieurs morceaux : on attend tous ses octets avant de le lire
                 While Controle_header_utf8 And bytesRead > 0 And bytesRead < taille_header
-                    Dim suite_header As Integer = MonSocketClient.Receive(receptionHeader, bytesRead, taille_header - bytesRead, SocketFlags.None)
+                    Dim suite_header As Integer = MonSocketClient.Receive(tampon_reception, bytesRead, taille_header - bytesRead, SocketFlags.None)
                     If suite_header = 0 Then bytesRead = 0 Else bytesRead += suite_header
                 End While
                 If bytesRead = 0 Then
@@ -828,12 +828,12 @@ Public Class Client
 
                 If Controle_header_utf8 = True Then
                     'Le header est pour l'instant en utf-8
-                    receptionHeader_utf8 = System.Text.Encoding.UTF8.GetString(receptionHeader)
+                    receptionHeader_utf8 = System.Text.Encoding.UTF8.GetString(tampon_reception)
                     'Ici, sous condition, il faudrait décoder le header si on veut lui ajouter un techno de systeme d'integrité ou autre.
                     receptionHeader_type = ""
                     receptionHeader_taille = 0
-                    receptionHeader_latin = ""
-                    receptionHeader_xml = ""
+                    receptionHeader_param = ""
+                    receptionHeader_type_tableau = ""
                     'Et on récupère les valeurs du header
                     receptionHeader_type = receptionHeader_utf8.Split("|")(0)
                 End If
@@ -845,20 +845,20 @@ Public Class Client
 
                         If Controle_header_utf8 = True Then
                             receptionHeader_taille = Integer.Parse(receptionHeader_utf8.Split("|")(1))
-                            receptionHeader_latin = receptionHeader_utf8.Split("|")(2)
+                            receptionHeader_param = receptionHeader_utf8.Split("|")(2)
                             If debug Then
                                 MAJ_Logs("Header : " & receptionHeader_utf8)
-                                MAJ_Logs("Données | " & receptionHeader_taille & " | " & receptionHeader_latin)
+                                MAJ_Logs("Données | " & receptionHeader_taille & " | " & receptionHeader_param)
                             End If
                         End If
                         If Controle_header_utf8 = True Then
 
                             'On démarre la lecture du fichier pour obtenir sa taille et son nom
                             test = test + 1
-                            nom_fichier = renommer_fichier(receptionHeader_latin)
+                            nom_fichier = renommer_fichier(receptionHeader_param)
                             FileDestination = New FileStream(ini_downloads_path & "\" & nom_fichier, FileMode.Create)
                             taille_fichier_lecture = bytesRead - taille_header
-                            FileDestination.Write(receptionHeader, taille_header, taille_fichier_lecture)
+                            FileDestination.Write(tampon_reception, taille_header, taille_fichier_lecture)
                             compteur_reception = compteur_reception + taille_fichier_lecture
                             MAJ_status_dl(compteur_reception, receptionHeader_taille)
                             save_chat_msg("Réception du fichier """ & nom_fichier & """" & " (" & detect_appropriate_size(receptionHeader_taille, 2) & ")" & " en cours du serveur ...")
@@ -866,7 +866,7 @@ Public Class Client
                         Else
 
                             'On écrit dans le fichier.
-                            FileDestination.Write(receptionHeader, 0, bytesRead)
+                            FileDestination.Write(tampon_reception, 0, bytesRead)
                             compteur_reception = compteur_reception + bytesRead
 
                         End If
@@ -883,7 +883,7 @@ Public Class Client
                             FileDestination.Close()
                             save_chat_msg("Réception du fichier """ & nom_fichier & """" & " (" & detect_appropriate_size(receptionHeader_taille, 2) & ") terminée.")
                             MAJ_Logs("Réception du fichier """ & nom_fichier & """" & " (" & detect_appropriate_size(receptionHeader_taille, 2) & ") terminée.")
-                            Me.programmer_envoi("fin_dl", receptionHeader_latin & "|" & receptionHeader_taille)
+                            Me.programmer_envoi("fin_dl", receptionHeader_param & "|" & receptionHeader_taille)
                         End If
 
                         Exit Select
@@ -893,11 +893,11 @@ Public Class Client
 
                         If Controle_header_utf8 = True Then
                             receptionHeader_taille = Integer.Parse(receptionHeader_utf8.Split("|")(1))
-                            receptionHeader_latin = receptionHeader_utf8.Split("|")(3)
+                            receptionHeader_param = receptionHeader_utf8.Split("|")(3)
                             receptionHeader2_type = receptionHeader_utf8.Split("|")(2)
                             If debug Then
                                 MAJ_Logs("Header : " & receptionHeader_utf8)
-                                MAJ_Logs("Données | " & receptionHeader_taille & " | " & receptionHeader_latin)
+                                MAJ_Logs("Données | " & receptionHeader_taille & " | " & receptionHeader_param)
                             End If
                         End If
 
@@ -905,10 +905,10 @@ Public Class Client
 
                             'On démarre la lecture du fichier pour obtenir sa taille et son nom
                             test = test + 1
-                            nom_fichier = renommer_fichier(receptionHeader_latin)
+                            nom_fichier = renommer_fichier(receptionHeader_param)
                             FileDestination = New FileStream(ini_downloads_path & "\" & nom_fichier, FileMode.Create)
                             taille_fichier_lecture = bytesRead - taille_header
-                            FileDestination.Write(receptionHeader, taille_header, taille_fichier_lecture)
+                            FileDestination.Write(tampon_reception, taille_header, taille_fichier_lecture)
                             compteur_reception = compteur_reception + taille_fichier_lecture
                             save_chat_msg("Réception du fichier """ & nom_fichier & """" & " (" & detect_appropriate_size(receptionHeader_taille, 2) & ")" & " en cours du serveur ...")
                             MAJ_Logs("Réception du fichier """ & nom_fichier & """" & " (" & detect_appropriate_size(receptionHeader_taille, 2) & ")" & " en cours du serveur ...")
@@ -916,7 +916,7 @@ Public Class Client
                         Else
 
                             'On écrit dans le fichier
-                            FileDestination.Write(receptionHeader, 0, bytesRead)
+                            FileDestination.Write(tampon_reception, 0, bytesRead)
                             compteur_reception = compteur_reception + bytesRead
 
                         End If
@@ -933,7 +933,7 @@ Public Class Client
                             FileDestination.Close()
                             save_chat_msg("Réception du fichier """ & nom_fichier & """" & " (" & detect_appropriate_size(receptionHeader_taille, 2) & ") terminée.")
                             MAJ_Logs("Réception du fichier """ & nom_fichier & """" & " (" & detect_appropriate_size(receptionHeader_taille, 2) & ") terminée.")
-                            Me.programmer_envoi("fin_dl", receptionHeader_latin & "|" & receptionHeader_taille)
+                            Me.programmer_envoi("fin_dl", receptionHeader_param & "|" & receptionHeader_taille)
                         End If
 
                         Exit Select
@@ -950,10 +950,10 @@ Public Class Client
 
                         If Controle_header_utf8 = True Then
                             taille_fichier_lecture = bytesRead - taille_header
-                            data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(receptionHeader, taille_header, taille_fichier_lecture)
+                            data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(tampon_reception, taille_header, taille_fichier_lecture)
                             compteur_reception = compteur_reception + taille_fichier_lecture
                         Else
-                            data_recue_utf8 &= decoder_utf8(decodeur, receptionHeader, bytesRead)
+                            data_recue_utf8 &= decoder_utf8(decodeur, tampon_reception, bytesRead)
                             compteur_reception = compteur_reception + bytesRead
                         End If
 
@@ -977,10 +977,10 @@ Public Class Client
 
                         If Controle_header_utf8 = True Then
                             taille_fichier_lecture = bytesRead - taille_header
-                            data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(receptionHeader, taille_header, taille_fichier_lecture)
+                            data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(tampon_reception, taille_header, taille_fichier_lecture)
                             compteur_reception = compteur_reception + taille_fichier_lecture
                         Else
-                            data_recue_utf8 &= decoder_utf8(decodeur, receptionHeader, bytesRead)
+                            data_recue_utf8 &= decoder_utf8(decodeur, tampon_reception, bytesRead)
                             compteur_reception = compteur_reception + bytesRead
                         End If
 
@@ -1001,10 +1001,10 @@ Public Class Client
 
                         If Controle_header_utf8 = True Then
                             taille_fichier_lecture = bytesRead - taille_header
-                            data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(receptionHeader, taille_header, taille_fichier_lecture)
+                            data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(tampon_reception, taille_header, taille_fichier_lecture)
                             compteur_reception = compteur_reception + taille_fichier_lecture
                         Else
-                            data_recue_utf8 &= decoder_utf8(decodeur, receptionHeader, bytesRead)
+                            data_recue_utf8 &= decoder_utf8(decodeur, tampon_reception, bytesRead)
                             compteur_reception = compteur_reception + bytesRead
                         End If
 
@@ -1027,10 +1027,10 @@ Public Class Client
 
                         If Controle_header_utf8 = True Then
                             taille_fichier_lecture = bytesRead - taille_header
-                            data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(receptionHeader, taille_header, taille_fichier_lecture)
+                            data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(tampon_reception, taille_header, taille_fichier_lecture)
                             compteur_reception = compteur_reception + taille_fichier_lecture
                         Else
-                            data_recue_utf8 &= decoder_utf8(decodeur, receptionHeader, bytesRead)
+                            data_recue_utf8 &= decoder_utf8(decodeur, tampon_reception, bytesRead)
                             compteur_reception = compteur_reception + bytesRead
                         End If
 
@@ -1055,10 +1055,10 @@ Public Class Client
 
                         If Controle_header_utf8 = True Then
                             taille_fichier_lecture = bytesRead - taille_header
-                            data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(receptionHeader, taille_header, taille_fichier_lecture)
+                            data_recue_utf8 &= System.Text.Encoding.UTF8.GetString(tampon_reception, taille_header, taille_fichier_lecture)
                             compteur_reception = compteur_reception + taille_fichier_lecture
                         Else
-                            data_recue_utf8 &= decoder_utf8(decodeur, receptionHeader, bytesRead)
+                            data_recue_utf8 &= decoder_utf8(decodeur, tampon_reception, bytesRead)
                             compteur_reception = compteur_reception + bytesRead
                         End If
 
@@ -1071,33 +1071,33 @@ Public Class Client
 
                         If Controle_header_utf8 = True Then
                             receptionHeader_taille = Integer.Parse(receptionHeader_utf8.Split("|")(1))
-                            receptionHeader_latin = receptionHeader_utf8.Split("|")(2)
-                            receptionHeader_xml = receptionHeader_utf8.Split("|")(3)
+                            receptionHeader_param = receptionHeader_utf8.Split("|")(2)
+                            receptionHeader_type_tableau = receptionHeader_utf8.Split("|")(3)
                             If debug Then
                                 MAJ_Logs("Header : " & receptionHeader_utf8)
-                                MAJ_Logs("Données | " & receptionHeader_taille & " | " & receptionHeader_latin & " | " & receptionHeader_xml)
+                                MAJ_Logs("Données | " & receptionHeader_taille & " | " & receptionHeader_param & " | " & receptionHeader_type_tableau)
                             End If
                         End If
 
                         If Controle_header_utf8 = True Then
                             taille_fichier_lecture = bytesRead - taille_header
-                            data_recue_xml &= System.Text.Encoding.UTF8.GetString(receptionHeader, taille_header, taille_fichier_lecture)
+                            data_recue_xml &= System.Text.Encoding.UTF8.GetString(tampon_reception, taille_header, taille_fichier_lecture)
                             compteur_reception = compteur_reception + taille_fichier_lecture
                         Else
-                            data_recue_xml &= decoder_utf8(decodeur, receptionHeader, bytesRead)
+                            data_recue_xml &= decoder_utf8(decodeur, tampon_reception, bytesRead)
                             compteur_reception = compteur_reception + bytesRead
                         End If
 
                         If compteur_reception = receptionHeader_taille Then 'Si on a lu tout le fichier
-                            Dim liste_clients() As String = infos_client_from_xml(data_recue_xml, receptionHeader_xml) 'On utilise cette fonction pour convertir le xml en tableau de string (on est conscient de la redondance très contre productive avec le parsing de la variable receptionHeader_xml ci-dessus ...)
+                            Dim liste_clients() As String = infos_client_from_xml(data_recue_xml, receptionHeader_type_tableau) 'On utilise cette fonction pour convertir le xml en tableau de string (on est conscient de la redondance très contre productive avec le parsing de la variable receptionHeader_type_tableau ci-dessus ...)
                             maj_liste_clients(liste_clients)
-                            If receptionHeader_latin = "demandee" Then
+                            If receptionHeader_param = "demandee" Then
                                 MsgBox("Mise à jour de la liste des clients effectuée", MsgBoxStyle.Information)
                             End If
                         End If
 
                         'Maintenant que toutes les données sont lues, on allou la mémoire en prévision de réception de données destinées à voir le jour ...
-                        receptionHeader = New [Byte](33) {}
+                        tampon_reception = New [Byte](33) {}
 
                         Exit Select
 
@@ -1110,20 +1110,20 @@ Public Class Client
                 'C'est plus approprié de réinitaliser la taille des variables pour stocker le fichier ici plutot qu'à chaque début de boucle sans condition (car appel à l'architecture 30s/mn)
                 'Permet ainsi de réaliser une architecture plus rapide, sans toutefois réduire la vitesse de l'uplann
                 If compteur_reception = receptionHeader_taille Then
-                    receptionHeader = New [Byte](taille_header - 1) {}
+                    tampon_reception = New [Byte](taille_header - 1) {}
                 Else
 
                     If Controle_header_utf8 = True Then
                         If receptionHeader_taille >= 256 Then
-                            receptionHeader = New [Byte](256 - 1) {}
+                            tampon_reception = New [Byte](256 - 1) {}
                         Else
-                            receptionHeader = New [Byte](receptionHeader_taille - 1) {}
+                            tampon_reception = New [Byte](receptionHeader_taille - 1) {}
                         End If
                     Else
                         If (receptionHeader_taille - compteur_reception) >= 256 Then
-                            receptionHeader = New [Byte](256 - 1) {}
+                            tampon_reception = New [Byte](256 - 1) {}
                         Else
-                            receptionHeader = New [Byte]((receptionHeader_taille - compteur_reception) - 1) {}
+                            tampon_reception = New [Byte]((receptionHeader_taille - compteur_reception) - 1) {}
                         End If
                     End If
 
@@ -1131,7 +1131,7 @@ Public Class Client
 
                 'Ainsi, la lecture du fichier peut être réaliser directement par la taille de l'array (syntaxe simple donc), 
                 '   mais également par la valeur de la taille du header
-                receptionHeader2 = receptionHeader
+                receptionHeader2 = tampon_reception
                 Controle_header_utf8 = False
 
                 'C'est bon, tout le fichier est reçu, inutile de passer par la condition "TailleFichier > 3184"
@@ -1144,7 +1144,7 @@ Public Class Client
                     receptionHeader_utf8 = ""
                     receptionHeader_type = ""
                     receptionHeader_taille = 0
-                    receptionHeader_latin = ""
+                    receptionHeader_param = ""
                     data_recue_latin = ""
                     data_recue_utf8 = ""
                     data_recue_xml = ""
@@ -1215,8 +1215,8 @@ Public Class Client
         Try
 
             Dim taille_params As Integer = 0
-            Dim receptionInfo As String = ""
-            Dim receptionHeader As String = ""
+            Dim header As String = ""
+            Dim header_normalise As String = ""
             Dim send_msg As Byte() = Nothing
             Dim taille_fichier As Integer = 0
 
@@ -1225,7 +1225,7 @@ Public Class Client
 
                 Case "donnees"
 
-                    Dim envoiHeader_info2 As Byte()
+                    Dim envoiHeader As Byte()
                     Dim envoiHeader_info_data As Byte()
 
                     If debug Then MAJ_Logs("Envoi de données")
@@ -1235,17 +1235,17 @@ Public Class Client
                     taille_params = Infos_fichier.Length
                     Dim info_fichier As String = Path.GetFileName(FichierAEnvoyer).ToString
 
-                    receptionInfo = header_type & "|" & taille_params & "|" & info_fichier & "|"
-                    receptionHeader = normaliser_header(receptionInfo)
+                    header = header_type & "|" & taille_params & "|" & info_fichier & "|"
+                    header_normalise = normaliser_header(header)
 
 
                     MAJ_status_up(info_fichier, taille_fichier, True)
                     save_chat_msg("Envoi du fichier """ & info_fichier & """" & " (" & detect_appropriate_size(taille_fichier, 2) & ") au serveur en cours ...")
 
-                    If debug Then MAJ_Logs("Taille header : " & receptionHeader.Length & " Bytes")
-                    envoiHeader_info2 = System.Text.Encoding.UTF8.GetBytes(receptionHeader) 'On décompose le header
+                    If debug Then MAJ_Logs("Taille header : " & header_normalise.Length & " Bytes")
+                    envoiHeader = System.Text.Encoding.UTF8.GetBytes(header_normalise) 'On décompose le header
                     envoiHeader_info_data = System.IO.File.ReadAllBytes(FichierAEnvoyer) 'On décompose les données
-                    Dim combinedBytes As Byte() = envoiHeader_info2.Concat(envoiHeader_info_data).ToArray() 'On les combine
+                    Dim combinedBytes As Byte() = envoiHeader.Concat(envoiHeader_info_data).ToArray() 'On les combine
                     send_msg = combinedBytes
                     MAJ_Logs("Envoi du fichier """ & info_fichier & """" & " (" & detect_appropriate_size(taille_fichier, 2) & ")")
 
@@ -1260,9 +1260,9 @@ Public Class Client
                     'On compte la taille des données à envoyer
                     taille_params = envoiDonnees.Length
                     'Ici, sous condition, il faudrait encoder le header si on veut lui ajouter un techno de systeme d'integrité ou autre.
-                    receptionInfo = header_type & "|" & taille_params & "|" & infos_client_header_xml & "|"
-                    receptionHeader = normaliser_header(receptionInfo)
-                    Dim envoiHeader As Byte() = System.Text.Encoding.UTF8.GetBytes(receptionHeader)
+                    header = header_type & "|" & taille_params & "|" & infos_client_header_xml & "|"
+                    header_normalise = normaliser_header(header)
+                    Dim envoiHeader As Byte() = System.Text.Encoding.UTF8.GetBytes(header_normalise)
                     Dim combinedBytes As Byte() = envoiHeader.Concat(envoiDonnees).ToArray()
                     send_msg = combinedBytes
 
@@ -1276,10 +1276,10 @@ Public Class Client
                     'Ici, sous condition, il faudrait encoder les données si on veut lui ajouter un techno de systeme d'integrité ou autre.
                     envoiHeader_info_data = System.Text.Encoding.UTF8.GetBytes(params) 'On décompose les données
                     taille_params = envoiHeader_info_data.Length
-                    receptionInfo = header_type & "|" & taille_params & "|"
-                    receptionHeader = normaliser_header(receptionInfo)
-                    Dim envoiHeader_info2 As Byte() = System.Text.Encoding.UTF8.GetBytes(receptionHeader) 'On décompose le header
-                    Dim combinedBytes As Byte() = envoiHeader_info2.Concat(envoiHeader_info_data).ToArray()
+                    header = header_type & "|" & taille_params & "|"
+                    header_normalise = normaliser_header(header)
+                    Dim envoiHeader As Byte() = System.Text.Encoding.UTF8.GetBytes(header_normalise) 'On décompose le header
+                    Dim combinedBytes As Byte() = envoiHeader.Concat(envoiHeader_info_data).ToArray()
                     send_msg = combinedBytes
 
                 Case "fin_dl"
@@ -1289,10 +1289,10 @@ Public Class Client
                     'Ici, sous condition, il faudrait encoder les données si on veut lui ajouter un techno de systeme d'integrité ou autre.
                     envoiHeader_info_data = System.Text.Encoding.UTF8.GetBytes(params) 'On décompose les données
                     taille_params = envoiHeader_info_data.Length
-                    receptionInfo = header_type & "|" & taille_params & "|" & params & "|"
-                    receptionHeader = normaliser_header(receptionInfo) 'On normalise la taille du header
-                    Dim envoiHeader_info2 As Byte() = System.Text.Encoding.UTF8.GetBytes(receptionHeader) 'On décompose le header
-                    Dim combinedBytes As Byte() = envoiHeader_info2.Concat(envoiHeader_info_data).ToArray() 'On fusionne le tout
+                    header = header_type & "|" & taille_params & "|" & params & "|"
+                    header_normalise = normaliser_header(header) 'On normalise la taille du header
+                    Dim envoiHeader As Byte() = System.Text.Encoding.UTF8.GetBytes(header_normalise) 'On décompose le header
+                    Dim combinedBytes As Byte() = envoiHeader.Concat(envoiHeader_info_data).ToArray() 'On fusionne le tout
                     send_msg = combinedBytes
 
                 Case "ask_maj_liste_clients"
@@ -1302,10 +1302,10 @@ Public Class Client
                     'Ici, sous condition, il faudrait encoder les données si on veut lui ajouter un techno de systeme d'integrité ou autre.
                     envoiHeader_info_data = System.Text.Encoding.UTF8.GetBytes(params) 'On décompose les données
                     taille_params = envoiHeader_info_data.Length
-                    receptionInfo = header_type & "|" & taille_params & "|" & params & "|"
-                    receptionHeader = normaliser_header(receptionInfo) 'On normalise la taille du header
-                    Dim envoiHeader_info2 As Byte() = System.Text.Encoding.UTF8.GetBytes(receptionHeader) 'On décompose le header
-                    Dim combinedBytes As Byte() = envoiHeader_info2.Concat(envoiHeader_info_data).ToArray() 'On fusionne le tout
+                    header = header_type & "|" & taille_params & "|" & params & "|"
+                    header_normalise = normaliser_header(header) 'On normalise la taille du header
+                    Dim envoiHeader As Byte() = System.Text.Encoding.UTF8.GetBytes(header_normalise) 'On décompose le header
+                    Dim combinedBytes As Byte() = envoiHeader.Concat(envoiHeader_info_data).ToArray() 'On fusionne le tout
                     send_msg = combinedBytes
 
                 Case Else
