@@ -22,8 +22,8 @@ Partial Public Class Serveur
 
             For Each line In lines
                 If line.Contains("=") Then
-                    If line.ToString.Split("=")(0) = nom_cle Then
-                        Return line.ToString().Split("=")(1)
+                    If line.Split("=")(0) = nom_cle Then
+                        Return line.Split("=")(1)
                     End If
                 End If
 
@@ -307,7 +307,6 @@ Partial Public Class Serveur
     End Sub
 
     Public Function infos_client_from_xml(ByVal donnees_xml As String, ByVal sys_type As String) As String()
-        Dim writer As New StringWriter()
         Dim reader As New StringReader(donnees_xml)
         Dim serializer As New XmlSerializer(GetType(String()))
         Dim infos_client_recept As String()

@@ -16,9 +16,7 @@ Partial Public Class Serveur
     ''' </summary>
     Sub envoi_infos(ByVal header_type As String, ByVal params As String, ByVal client_socket As Socket, ByVal client_nom As String)
 
-        Dim BytesSend As Integer
         Dim header As String
-        Dim tampon As String
         Dim tampon_arrondie As String
         Dim taille_final As Integer = 0
         Dim octets() As Byte
@@ -34,22 +32,19 @@ Partial Public Class Serveur
             Select Case header_type
 
                 Case "donnees"
-                    Dim debug_mod As Boolean = False
-
-                    If debug_mod = True Then
+                    If debug = True Then
                         MAJ_Logs("envoi de données")
                     End If
 
                     Dim fichier As String = ""
-                    Dim dossier As String = ""
                     fichier = params
                     Dim myFileInfo As FileInfo = New FileInfo(fichier)
                     ' CInt throws OverflowException for files larger than Integer.MaxValue bytes,
                     ' and that exception lands in the Catch.
                     Dim taille_octet As Integer = CInt(myFileInfo.Length)
                     taille_final = CInt(myFileInfo.Length)
-                    Dim nomFichier As String = Path.GetFileName(fichier).ToString
-                    header = header_type & "|" & taille_final & "|" & dossier & nomFichier & "|"
+                    Dim nomFichier As String = Path.GetFileName(fichier)
+                    header = header_type & "|" & taille_final & "|" & nomFichier & "|"
                     tampon_arrondie = normaliser_header(header)
 
                     MAJ_status_up(nomFichier, taille_octet, True)
@@ -58,20 +53,16 @@ Partial Public Class Serveur
                     octets = Encoding.UTF8.GetBytes(tampon_arrondie)
                     ' The whole file is read into memory and joined to the header before sending.
                     octets2 = File.ReadAllBytes(fichier)
-                    Dim final_buffer_temp() As Byte = octets.Concat(octets2).ToArray
-                    final_buffer = final_buffer_temp
+                    final_buffer = octets.Concat(octets2).ToArray
                     MAJ_Logs("Envoi du fichier """ & nomFichier & """" & " (" & detect_appropriate_size(taille_octet, 2) & ")")
 
 
                 Case "distrib_donnees"
-                    Dim debug_mod As Boolean = False
-
-                    If debug_mod = True Then
+                    If debug = True Then
                         MAJ_Logs("envoi de données (distribution)")
                     End If
 
                     Dim fichier As String = ""
-                    Dim dossier As String = ""
                     Dim dossier_nom As String = ""
                     ' params must be "source name|file path". Index 0 is the sender's name and
                     ' index 1 is the path.
@@ -82,7 +73,7 @@ Partial Public Class Serveur
                     Dim myFileInfo As FileInfo = New FileInfo(fichier)
                     Dim taille_octet As Integer = CInt(myFileInfo.Length)
                     taille_final = CInt(myFileInfo.Length)
-                    Dim nomFichier As String = Path.GetFileName(fichier).ToString
+                    Dim nomFichier As String = Path.GetFileName(fichier)
                     header = header_type & "|" & taille_final & "|" & dossier_nom & nomFichier & "|"
                     tampon_arrondie = normaliser_header(header)
 
@@ -91,15 +82,12 @@ Partial Public Class Serveur
 
                     octets = Encoding.UTF8.GetBytes(tampon_arrondie)
                     octets2 = File.ReadAllBytes(fichier)
-                    Dim final_buffer_temp() As Byte = octets.Concat(octets2).ToArray
-                    final_buffer = final_buffer_temp
+                    final_buffer = octets.Concat(octets2).ToArray
                     MAJ_Logs("Envoi du fichier """ & nomFichier & """" & " (" & detect_appropriate_size(taille_octet, 2) & ") à " & recup_nom_client_from_socket(client_socket, Me.LV_Clients_light) & " en cours ...")
 
 
                 Case "fin_dl"
-                    Dim debug_mod As Boolean = False
-
-                    If debug_mod = True Then
+                    If debug = True Then
                         MAJ_Logs("Envoi de la notification de fin de téléchargement")
                     End If
 
@@ -107,21 +95,17 @@ Partial Public Class Serveur
                     ' size field counts only the payload bytes.
                     octets2 = Encoding.UTF8.GetBytes(params)
                     taille_final = octets2.Length
-                    Dim nom_fichier As String = params
-                    header = header_type & "|" & taille_final & "|" & nom_fichier & "|"
+                    header = header_type & "|" & taille_final & "|" & params & "|"
                     tampon_arrondie = normaliser_header(header)
                     octets = Encoding.UTF8.GetBytes(tampon_arrondie)
-                    Dim final_buffer_temp() As Byte = octets.Concat(octets2).ToArray
-                    final_buffer = final_buffer_temp
+                    final_buffer = octets.Concat(octets2).ToArray
 
 
                 Case "texte"
                     ' The message is saved to the chat before the send is attempted. It stays in
                     ' the history even if the send fails.
                     save_chat_msg("Serveur : " & params)
-                    Dim debug_mod As Boolean = False
-
-                    If debug_mod = True Then
+                    If debug = True Then
                         MAJ_Logs("Envoi du message : " & params)
                     End If
 
@@ -131,14 +115,11 @@ Partial Public Class Serveur
                     header = header_type & "|" & taille_final & "|"
                     tampon_arrondie = normaliser_header(header)
                     octets = Encoding.UTF8.GetBytes(tampon_arrondie)
-                    Dim final_buffer_temp() As Byte = octets.Concat(octets2).ToArray
-                    final_buffer = final_buffer_temp
+                    final_buffer = octets.Concat(octets2).ToArray
 
 
                 Case "redistrib_texte"
-                    Dim debug_mod As Boolean = False
-
-                    If debug_mod = True Then
+                    If debug = True Then
                         MAJ_Logs("Redistribution du message : " & params)
                     End If
 
@@ -149,45 +130,34 @@ Partial Public Class Serveur
                     header = header_type & "|" & taille_final & "|"
                     tampon_arrondie = normaliser_header(header)
                     octets = Encoding.UTF8.GetBytes(tampon_arrondie)
-                    Dim final_buffer_temp() As Byte = octets.Concat(octets2).ToArray
-                    final_buffer = final_buffer_temp
+                    final_buffer = octets.Concat(octets2).ToArray
 
                 Case "auth_error"
-                    Dim debug_mod As Boolean = False
-
-                    If debug_mod = True Then
+                    If debug = True Then
                         MAJ_Logs("Envoi du message : " & params)
                     End If
 
                     octets2 = Encoding.UTF8.GetBytes(params)
                     taille_final = octets2.Length
-                    Dim texte As String = params
-                    header = header_type & "|" & taille_final & "|" & texte & "|"
+                    header = header_type & "|" & taille_final & "|" & params & "|"
                     tampon_arrondie = normaliser_header(header)
                     octets = Encoding.UTF8.GetBytes(tampon_arrondie)
-                    Dim final_buffer_temp() As Byte = octets.Concat(octets2).ToArray
-                    final_buffer = final_buffer_temp
+                    final_buffer = octets.Concat(octets2).ToArray
 
                 Case "auth_ok"
-                    Dim debug_mod As Boolean = False
-
-                    If debug_mod = True Then
+                    If debug = True Then
                         MAJ_Logs("Envoi du message : " & params)
                     End If
 
                     octets2 = Encoding.UTF8.GetBytes(params)
                     taille_final = octets2.Length
-                    Dim texte As String = params
-                    header = header_type & "|" & taille_final & "|" & texte & "|"
+                    header = header_type & "|" & taille_final & "|" & params & "|"
                     tampon_arrondie = normaliser_header(header)
                     octets = Encoding.UTF8.GetBytes(tampon_arrondie)
-                    Dim final_buffer_temp() As Byte = octets.Concat(octets2).ToArray
-                    final_buffer = final_buffer_temp
+                    final_buffer = octets.Concat(octets2).ToArray
 
                 Case "maj_liste_clients"
-                    Dim debug_mod As Boolean = False
-
-                    If debug_mod = True Then
+                    If debug = True Then
                         MAJ_Logs("Envoi de la liste des clients")
                     End If
 
@@ -212,8 +182,7 @@ Partial Public Class Serveur
                     header = header_type & "|" & taille_final & "|" & requete_type_du_tableau & "|" & type_du_tableau & "|"
                     tampon_arrondie = normaliser_header(header)
                     octets = Encoding.UTF8.GetBytes(tampon_arrondie)
-                    Dim final_buffer_temp() As Byte = octets.Concat(octets2).ToArray
-                    final_buffer = final_buffer_temp
+                    final_buffer = octets.Concat(octets2).ToArray
 
 
                 Case Else
@@ -223,12 +192,10 @@ Partial Public Class Serveur
 
             End Select
 
-            Dim debug As Boolean = False
-
             If debug = True Then
                 MAJ_Logs("envoi en cours " & header & " au client : " & client_nom)
             End If
-            BytesSend = client_socket.Send(final_buffer)
+            client_socket.Send(final_buffer)
 
             If debug = True Then
                 MAJ_Logs("envoi " & header & " terminé")
@@ -400,8 +367,7 @@ Partial Public Class Serveur
         Dim retour As DialogResult = OFD_Choix_envoi_fichier.ShowDialog
 
         If retour = Windows.Forms.DialogResult.OK Then
-            Dim fichier_choisi As String = OFD_Choix_envoi_fichier.FileName.ToString
-            TB_Fichier_a_envoyer.Text = fichier_choisi
+            TB_Fichier_a_envoyer.Text = OFD_Choix_envoi_fichier.FileName
             OFD_Choix_envoi_fichier.InitialDirectory = System.IO.Path.GetDirectoryName(Me.TB_Fichier_a_envoyer.Text)
         End If
     End Sub
@@ -469,7 +435,7 @@ Partial Public Class Serveur
     ''' bytes and gets 215 underscores. A header already 223 bytes or longer is returned unchanged.
     ''' </summary>
     Public Function normaliser_header(ByVal header As String)
-        Dim testheader As String = header.ToString
+        Dim testheader As String = header
         ' Counts UTF-8 bytes, not characters, because the receiver reads a fixed byte count. An
         ' accented letter counts as two bytes here.
         Dim longheader As Integer = Encoding.UTF8.GetByteCount(testheader)

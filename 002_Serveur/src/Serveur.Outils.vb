@@ -39,9 +39,6 @@ Partial Public Class Serveur
         Dim socket_client As System.Net.Sockets.Socket = parametres(0)
         Dim case_num As Integer = parametres(1)
 
-        'resout le bug du #index d'un tableau qui contient 1 max (index tourne de 0 a 1), donc l'#index max autorisé = 1
-        Dim taille_avant As Integer
-
         ' Each slot keeps its own cursor into the one shared queue, and the loop runs until that
         ' cursor reaches the queue's length. The length is read again on every pass, so tasks
         ' appended while this thread runs are still sent.
@@ -56,7 +53,6 @@ reprise:
                 Return
             End If
 
-            taille_avant = liste_envoi_bis.Length
             If (envoi_en_cours(case_num) < liste_envoi_bis.Length) And (envoi_en_cours(case_num) <> liste_envoi_bis.Length) Then
                 Dim une_tache As envoi
                 SyncLock VariableLock ' la tâche est lue une fois remplie par programmer_envoi
@@ -259,12 +255,11 @@ reprise:
 #Region "Recupere les IPs"
 
     Public Function get_ipv4()
-        For Each ipa As IPAddress In Dns.GetHostAddresses(My.Computer.Name.ToString())
+        For Each ipa As IPAddress In Dns.GetHostAddresses(My.Computer.Name)
             ' "InterNetwork" is the name of AddressFamily.InterNetwork, so only the first IPv4
             ' address of the host is returned.
             If ipa.AddressFamily.ToString() = "InterNetwork" Then
-                Dim ip4 As String = ipa.ToString()
-                Return ip4
+                Return ipa.ToString()
             End If
         Next
 
@@ -345,8 +340,7 @@ reprise:
                 If m("IPAddress") Is Nothing Then Return Nothing
                 ' This array can also hold IPv6 entries, which is why callers filter each entry
                 ' with detect_is_valide_ipv4.
-                Dim IPAddress As [String]() = DirectCast(m("IPAddress"), [String]())
-                Return IPAddress
+                Return DirectCast(m("IPAddress"), String())
             Next
         Catch err As ManagementException
             MsgBox("An error occurred while querying for WMI data: " + err.Message)
@@ -486,10 +480,8 @@ reprise:
         Next i
         ' The result is always 32 lowercase hex characters, which is the length detect_md5_crypt
         ' checks for.
-        Dim retour_crypte As String = sb.ToString().ToLower
-
         'On considère que cette fonction recoit les chaines uniquement si elle doivent eg. la fonction checkera donc le type de valeur
-        Return retour_crypte
+        Return sb.ToString().ToLower
     End Function
 
     ''' <summary>

@@ -248,7 +248,6 @@ Partial Public Class Serveur
 
         Dim MonSocketClient As Socket = parametres(0)
         Dim IndexSocketClient As Integer = parametres(1)
-        Const taille_header As Integer = 223
         Dim tampon_reception(taille_header - 1) As Byte
         Dim transfert_en_cours As Boolean = True
 
@@ -322,7 +321,6 @@ Partial Public Class Serveur
 
                         If premier_paquet = True Then
 
-                            test += 1
                             nom_du_fichier_reception = renommer_fichier(Path.GetFileName(nom_du_fichier))
                             FichierRecu = New System.IO.FileStream(ini_downloads_path & "\" & nom_du_fichier_reception, FileMode.Create)
 
@@ -521,8 +519,6 @@ Partial Public Class Serveur
                     End If
                 End If
 
-                Dim remettre_buffer_par_defaut As Byte() = tampon_reception
-
                 premier_paquet = False
 
                 If total_reception = status_body Then
@@ -548,7 +544,7 @@ Partial Public Class Serveur
 
         Catch ex As Exception
             If Not arret_lancer Then
-                Dim erreur_recuperer As String = ex.Message.ToString
+                Dim erreur_recuperer As String = ex.Message
                 ' Une connexion coupée (par le client ou en route) se reconnaît aussi à son code, quelle que soit la langue du système
                 If TypeOf ex Is SocketException AndAlso {SocketError.ConnectionReset, SocketError.ConnectionAborted}.Contains(CType(ex, SocketException).SocketErrorCode) Then erreur_recuperer = "Une connexion existante a dû être fermée par l’hôte distant"
                 Select Case erreur_recuperer
@@ -556,11 +552,7 @@ Partial Public Class Serveur
 
                     Case "Une connexion existante a dû être fermée par l’hôte distant"
 
-                        Dim client_connecter_end_point As String = MonSocketClient.RemoteEndPoint.ToString
-
-                        Dim result_client_connecter As String = client_connecter(MonSocketClient, LV_Clients)
-
-                        If result_client_connecter Then
+                        If client_connecter(MonSocketClient, LV_Clients) Then
                             deconnexion_du_client(MonSocketClient)
 
                         Else

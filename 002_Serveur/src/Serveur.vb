@@ -129,7 +129,7 @@ Partial Public Class Serveur
     Private nbr_envois_fichiers_terminer As Integer = 0
 
     ''INI UI
-    Private ini_path_fichier_config As String = My.Application.Info.DirectoryPath.ToString & "\config_serveur.ini"
+    Private ini_path_fichier_config As String = My.Application.Info.DirectoryPath & "\config_serveur.ini"
     Private ini_uploads_path_default As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments + "\LorsaVex Chat\fichiers à envoyer"
     Private ini_downloads_path_default As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments + "\LorsaVex Chat\fichiers reçus"
     Private ini_uploads_path As String = ""
@@ -141,7 +141,6 @@ Partial Public Class Serveur
 
     ''variables lock
     Private VariableLock_desactiver_ui_envoi_fichier As New Object    ''lock pour
-    Private test As Integer = 1
     ''' <summary>
     ''' Every piece of code that reads or writes the send list must SyncLock on this same instance;
     ''' a lock only excludes other holders of the same object.
@@ -149,7 +148,6 @@ Partial Public Class Serveur
     Private VariableLock As New Object      ''Lock pour accéder a la liste des envois
 
 
-    '' test multi dim array lock
     Private liste_envoi_bis() As envoi
     Private liste_envoi_bis_cptr As Integer = 0
 
