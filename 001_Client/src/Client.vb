@@ -25,7 +25,7 @@ Public Class Client
     Dim Thread_reception As Thread
     Dim Thread_envoi As Thread
     Dim envoi_en_cours As Integer = 0
-    Dim ini_path_fichier_config As String = My.Application.Info.DirectoryPath.ToString & "\config_client.ini"
+    Dim ini_path_fichier_config As String = My.Application.Info.DirectoryPath & "\config_client.ini"
     Dim ini_uploads_path_default As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\LorsaVex Chat\fichiers à envoyer"
     Dim ini_downloads_path_default As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\LorsaVex Chat\fichiers reçus"
     Dim ini_uploads_path As String = ""
@@ -43,8 +43,8 @@ Public Class Client
             Dim lignes As IEnumerable(Of String) = System.IO.File.ReadLines(path)
             For Each ligne As String In lignes
                 If ligne.Contains("=") Then 'Si contient "=", c'est qu'il s'agit d'une ligne contenant clé=valeur ...
-                    If ligne.ToString.Split("=")(0) = nom_cle Then 'Si la clé correspond, alors on retourne la valeur
-                        Return ligne.ToString.Split("=")(1)
+                    If ligne.Split("=")(0) = nom_cle Then 'Si la clé correspond, alors on retourne la valeur
+                        Return ligne.Split("=")(1)
                     Else
                         'Sinon on continue la boucle (avec le ligne suivante)
                     End If
@@ -137,9 +137,7 @@ Public Class Client
         Dim resultat_envoi As DialogResult
         Dim resultat_reception As DialogResult
 
-        Dim variable_a_tester As String = envoi_ou_reception
-
-        Select Case variable_a_tester
+        Select Case envoi_ou_reception
 
             Case "envoi"
 
@@ -408,7 +406,6 @@ Public Class Client
         Try
             Me.Thread_reception.Abort()
         Catch ex As Exception
-            Dim msg As String = ex.Message
         End Try
 
         Me.desactiver_ui(True)
@@ -450,7 +447,7 @@ Public Class Client
         Else
             'On obtient "dns_valide" ou "dns_invalide" selon la possibilité de résoudre le nom de DNS
             Try
-                Dim resolution_dns = System.Net.Dns.GetHostEntry(ip_ou_dns)
+                System.Net.Dns.GetHostEntry(ip_ou_dns)
                 detection_resultat = "dns_valide"
             Catch ex As Exception
                 detection_resultat = "dns_invalide"
@@ -500,14 +497,10 @@ Public Class Client
     '
 
     Public Function recup_infos_client() As String()
-        Dim hote As String
-        Dim ip_locale As IPAddress = IPAddress.Parse(CType(MonSocketClient.LocalEndPoint, System.Net.IPEndPoint).Address.ToString)
-        Dim pseudo_client As String = Me.Pseudo
-        Dim mdp As String = Me.mdp
-        hote = My.Computer.Name.ToString
+        Dim ip_locale As IPAddress = CType(MonSocketClient.LocalEndPoint, System.Net.IPEndPoint).Address
         Dim os As String = OsName.GetOSFullName(OsName.GetOSName())
         Dim type_os As String = detect_bits_cpu() & " Bits"
-        Dim infos_client() As String = {pseudo_client, ip_locale.ToString, hote, os, "---", type_os, mdp}
+        Dim infos_client() As String = {Me.Pseudo, ip_locale.ToString, My.Computer.Name, os, "---", type_os, Me.mdp}
         Return infos_client
     End Function
 
@@ -534,7 +527,6 @@ Public Class Client
 
     Public Function infos_client_from_xml(ByVal infos_client_xml As String, ByVal sys_type As String) As String()
         'XML en entrée, converti en tableau de string
-        Dim writer As New System.IO.StringWriter()
         Dim reader As New System.IO.StringReader(infos_client_xml)
         Dim deserialiseur As New System.Xml.Serialization.XmlSerializer(GetType(String()))
         Dim tableau_infos_client() As String = deserialiseur.Deserialize(reader)
@@ -743,10 +735,8 @@ Public Class Client
             'On ne culd'sac pas l'opération si plusieurs traitements suivent. 
             If thread Is Nothing Or (thread.ThreadState <> System.Threading.ThreadState.Running And thread.ThreadState <> System.Threading.ThreadState.Background) Then
 
-                'Détection du type de thread (piste à poursuivre pour appeler les threads)
-                Dim variable_a_tester As String = type_thread
-
-                Select Case variable_a_tester
+                'Détection du type de thread
+                Select Case type_thread
 
                     Case "reception"
                         thread = New Thread(AddressOf BackgroundThread_reception)
@@ -786,13 +776,6 @@ Public Class Client
         Dim receptionHeader_type_tableau As String = Nothing
         Dim data_recue_xml As String = Nothing
         Dim data_recue_utf8 As String = Nothing
-        Dim data_recue_latin As String = Nothing
-        Dim msg As String = Nothing
-
-        Dim receptionHeader2 As Byte()
-        Dim receptionHeader2_type As String = Nothing
-        Dim receptionHeader2_utf8 As String = Nothing
-        Dim msg2 As String = Nothing
 
         Dim nom_fichier As String = Nothing
         Dim nom_fichier_renomme As String = Nothing
@@ -854,7 +837,6 @@ Public Class Client
                         If Controle_header_utf8 = True Then
 
                             'On démarre la lecture du fichier pour obtenir sa taille et son nom
-                            test = test + 1
                             nom_fichier = renommer_fichier(receptionHeader_param)
                             FileDestination = New FileStream(ini_downloads_path & "\" & nom_fichier, FileMode.Create)
                             taille_fichier_lecture = bytesRead - taille_header
@@ -894,7 +876,6 @@ Public Class Client
                         If Controle_header_utf8 = True Then
                             receptionHeader_taille = Integer.Parse(receptionHeader_utf8.Split("|")(1))
                             receptionHeader_param = receptionHeader_utf8.Split("|")(3)
-                            receptionHeader2_type = receptionHeader_utf8.Split("|")(2)
                             If debug Then
                                 MAJ_Logs("Header : " & receptionHeader_utf8)
                                 MAJ_Logs("Données | " & receptionHeader_taille & " | " & receptionHeader_param)
@@ -904,7 +885,6 @@ Public Class Client
                         If Controle_header_utf8 = True Then
 
                             'On démarre la lecture du fichier pour obtenir sa taille et son nom
-                            test = test + 1
                             nom_fichier = renommer_fichier(receptionHeader_param)
                             FileDestination = New FileStream(ini_downloads_path & "\" & nom_fichier, FileMode.Create)
                             taille_fichier_lecture = bytesRead - taille_header
@@ -1129,9 +1109,6 @@ Public Class Client
 
                 End If
 
-                'Ainsi, la lecture du fichier peut être réaliser directement par la taille de l'array (syntaxe simple donc), 
-                '   mais également par la valeur de la taille du header
-                receptionHeader2 = tampon_reception
                 Controle_header_utf8 = False
 
                 'C'est bon, tout le fichier est reçu, inutile de passer par la condition "TailleFichier > 3184"
@@ -1145,11 +1122,8 @@ Public Class Client
                     receptionHeader_type = ""
                     receptionHeader_taille = 0
                     receptionHeader_param = ""
-                    data_recue_latin = ""
                     data_recue_utf8 = ""
                     data_recue_xml = ""
-                    msg = ""
-                    receptionHeader2_type = ""
                     nom_fichier = ""
                 End If
 
@@ -1158,7 +1132,7 @@ Public Class Client
         Catch ex As Exception
             'Erreur lors de la réception de données. Probablement que le serveur a été arreté ou que le réseau local a du s'éteindre.
             If Me.deconnexion_lancee = False Then 'On vérifie que la déconnexion n'est pas passée ici avant de balancer une msgbox ...
-                Dim msg_erreur As String = ex.Message.ToString
+                Dim msg_erreur As String = ex.Message
                 If msg_erreur <> "Le thread a été abandonné." Then
                     If msg_erreur = "Une connexion existante a dû être fermée par l’hôte distant" OrElse (TypeOf ex Is SocketException AndAlso CType(ex, SocketException).SocketErrorCode = SocketError.ConnectionReset) Then
                         deconnexion()
@@ -1181,8 +1155,7 @@ Public Class Client
     '
 
     Private Sub BT_Envoi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Envoi.Click
-        Dim message As String = Me.TB_Message.Text
-        Me.programmer_envoi("texte", message)
+        Me.programmer_envoi("texte", Me.TB_Message.Text)
         Me.TB_Message.Text = ""
     End Sub
 
@@ -1233,7 +1206,7 @@ Public Class Client
                     Dim Infos_fichier As New FileInfo(FichierAEnvoyer)
                     taille_fichier = Infos_fichier.Length
                     taille_params = Infos_fichier.Length
-                    Dim info_fichier As String = Path.GetFileName(FichierAEnvoyer).ToString
+                    Dim info_fichier As String = Path.GetFileName(FichierAEnvoyer)
 
                     header = header_type & "|" & taille_params & "|" & info_fichier & "|"
                     header_normalise = normaliser_header(header)
@@ -1245,8 +1218,7 @@ Public Class Client
                     If debug Then MAJ_Logs("Taille header : " & header_normalise.Length & " Bytes")
                     envoiHeader = System.Text.Encoding.UTF8.GetBytes(header_normalise) 'On décompose le header
                     envoiHeader_info_data = System.IO.File.ReadAllBytes(FichierAEnvoyer) 'On décompose les données
-                    Dim combinedBytes As Byte() = envoiHeader.Concat(envoiHeader_info_data).ToArray() 'On les combine
-                    send_msg = combinedBytes
+                    send_msg = envoiHeader.Concat(envoiHeader_info_data).ToArray() 'On les combine
                     MAJ_Logs("Envoi du fichier """ & info_fichier & """" & " (" & detect_appropriate_size(taille_fichier, 2) & ")")
 
                 Case "infos_client"
@@ -1263,8 +1235,7 @@ Public Class Client
                     header = header_type & "|" & taille_params & "|" & infos_client_header_xml & "|"
                     header_normalise = normaliser_header(header)
                     Dim envoiHeader As Byte() = System.Text.Encoding.UTF8.GetBytes(header_normalise)
-                    Dim combinedBytes As Byte() = envoiHeader.Concat(envoiDonnees).ToArray()
-                    send_msg = combinedBytes
+                    send_msg = envoiHeader.Concat(envoiDonnees).ToArray()
 
                 Case "texte"
 
@@ -1279,8 +1250,7 @@ Public Class Client
                     header = header_type & "|" & taille_params & "|"
                     header_normalise = normaliser_header(header)
                     Dim envoiHeader As Byte() = System.Text.Encoding.UTF8.GetBytes(header_normalise) 'On décompose le header
-                    Dim combinedBytes As Byte() = envoiHeader.Concat(envoiHeader_info_data).ToArray()
-                    send_msg = combinedBytes
+                    send_msg = envoiHeader.Concat(envoiHeader_info_data).ToArray()
 
                 Case "fin_dl"
 
@@ -1292,8 +1262,7 @@ Public Class Client
                     header = header_type & "|" & taille_params & "|" & params & "|"
                     header_normalise = normaliser_header(header) 'On normalise la taille du header
                     Dim envoiHeader As Byte() = System.Text.Encoding.UTF8.GetBytes(header_normalise) 'On décompose le header
-                    Dim combinedBytes As Byte() = envoiHeader.Concat(envoiHeader_info_data).ToArray() 'On fusionne le tout
-                    send_msg = combinedBytes
+                    send_msg = envoiHeader.Concat(envoiHeader_info_data).ToArray() 'On fusionne le tout
 
                 Case "ask_maj_liste_clients"
 
@@ -1305,8 +1274,7 @@ Public Class Client
                     header = header_type & "|" & taille_params & "|" & params & "|"
                     header_normalise = normaliser_header(header) 'On normalise la taille du header
                     Dim envoiHeader As Byte() = System.Text.Encoding.UTF8.GetBytes(header_normalise) 'On décompose le header
-                    Dim combinedBytes As Byte() = envoiHeader.Concat(envoiHeader_info_data).ToArray() 'On fusionne le tout
-                    send_msg = combinedBytes
+                    send_msg = envoiHeader.Concat(envoiHeader_info_data).ToArray() 'On fusionne le tout
 
                 Case Else
                     MsgBox("Type de données inconnu !" & vbCrLf & "Etes-vous sûr d'utiliser le client ""LorsaVex Chat"" pour communiquer avec le serveur ?", MsgBoxStyle.Exclamation, "Type de données inconnu")
@@ -1314,7 +1282,7 @@ Public Class Client
             End Select
 
             If debug Then MAJ_Logs("envoi en cours au serveur")
-            Dim send_txt As Integer = Me.MonSocketClient.Send(send_msg)
+            Me.MonSocketClient.Send(send_msg)
             If debug Then MAJ_Logs("envoi terminé")
 
         Catch ex As Exception
@@ -1327,7 +1295,7 @@ Public Class Client
 
     'Fonction de normalisation de la taille des headers
     Public Function normaliser_header(ByVal header As String)
-        Dim nouveau_header_variable As String = header.ToString
+        Dim nouveau_header_variable As String = header
         While System.Text.Encoding.UTF8.GetByteCount(nouveau_header_variable) < taille_header
             nouveau_header_variable &= "_"
         End While
@@ -1392,11 +1360,6 @@ reprise:
                 Exit Sub
             End If
 
-            Dim compteur As Integer = Me.liste_envoi_bis.Length
-            If Me.envoi_en_cours < compteur Then
-                Dim msg As String = "pour point arret VS"
-            End If
-
             If Me.envoi_en_cours < Me.liste_envoi_bis.Length And Me.envoi_en_cours <> Me.liste_envoi_bis.Length Then
                 Dim cible_envoi As envoi
                 SyncLock VariableLock 'L'élément est lu une fois rempli par programmer_envoi
@@ -1457,10 +1420,9 @@ reprise:
             tailleAffichageLegende = "To"
         End If
         If arrondi <> 0 Then
-            taille = Math.Round(taille, Integer.Parse(arrondi))
+            taille = Math.Round(taille, arrondi)
         End If
-        Dim taille_convertie As String = taille & " " & tailleAffichageLegende
-        Return taille_convertie
+        Return taille & " " & tailleAffichageLegende
     End Function
 
     Private Function isConnected_socket(ByVal socket As Socket)
@@ -1476,7 +1438,6 @@ reprise:
 
     Private Function renommer_fichier(ByVal nom_fichier As String)
         'Renvoie un nom de fichier encore libre dans le dossier de réception
-        Dim test As String = ""
         Dim num_test As Integer = 1
 
         'Seul le nom du fichier est conservé (sans aucun dossier), pour rester dans le dossier de réception
@@ -1492,11 +1453,9 @@ reprise:
             While System.IO.File.Exists(ini_downloads_path & "\" & info_fichier & " (" & num_test & ")" & info_extension_fichier) = True
                 num_test = num_test + 1
             End While
-            test = info_fichier & " (" & num_test & ")" & info_extension_fichier
-            Return test
+            Return info_fichier & " (" & num_test & ")" & info_extension_fichier
         Else
-            test = nom_fichier
-            Return test
+            Return nom_fichier
         End If
 
 
@@ -1569,8 +1528,7 @@ reprise:
         For i As Integer = 0 To hash.Length - 1
             destination.AppendFormat("{0:X2}", hash(i))
         Next
-        Dim chaine_crypter_result As String = destination.ToString.ToLower
-        Return chaine_crypter_result
+        Return destination.ToString.ToLower
     End Function
 
     Private Function detect_md5_crypt(ByVal valeur As String)
@@ -1602,8 +1560,7 @@ reprise:
         End If
         Dim resultat_fichier_a_envoyer As DialogResult = Me.OFD_Choix_envoi_fichier.ShowDialog()
         If resultat_fichier_a_envoyer = Windows.Forms.DialogResult.OK Then
-            Dim print_text As String = Me.OFD_Choix_envoi_fichier.FileName.ToString
-            Me.TB_Fichier_a_envoyer.Text = print_text
+            Me.TB_Fichier_a_envoyer.Text = Me.OFD_Choix_envoi_fichier.FileName
             Me.OFD_Choix_envoi_fichier.InitialDirectory = System.IO.Path.GetDirectoryName(Me.TB_Fichier_a_envoyer.Text)
         End If
     End Sub
@@ -1616,8 +1573,7 @@ reprise:
             'Doit êtres appliqué pour app à distance
             If System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(Me.TB_Fichier_a_envoyer.Text)) Then
                 If System.IO.File.Exists(Me.TB_Fichier_a_envoyer.Text) Then
-                    Dim nom_fichier As String = Me.TB_Fichier_a_envoyer.Text
-                    programmer_envoi("donnees", nom_fichier)
+                    programmer_envoi("donnees", Me.TB_Fichier_a_envoyer.Text)
                     Me.TB_Fichier_a_envoyer.Text = ""
                 Else
                     MsgBox("Le fichier sélectionné n'existe pas", MsgBoxStyle.Exclamation, "Le fichier n'existe pas")
@@ -1639,7 +1595,6 @@ reprise:
     ' Variables partagées contenant la socket client et les differents threads (connexion / réception / envoi)
     '
 
-    Dim test As Integer = 1
     Dim VariableLock As New Object()
 
 
