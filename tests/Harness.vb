@@ -215,9 +215,16 @@ Public MustInherit Class Harness
         Next
         Thread.Sleep(300)
         FermerBoites()
-        For Each fenetre As Form In Sur(Function() Ouvertes.Where(Function(f) Not f.InvokeRequired).ToArray)
+        Dim a_fermer As Form() = Sur(Function() Ouvertes.Where(Function(f) Not f.InvokeRequired).ToArray)
+        For Each fenetre As Form In a_fermer
             Lancer(Sub() fenetre.Close())
         Next
+        ' Un serveur fermé arrête ses fils ; la MsgBox qu'un fil montre alors ne doit pas passer au test suivant
+        Dim fin_fermeture As DateTime = DateTime.Now.AddSeconds(5)
+        While Sur(Function() a_fermer.Any(Function(f) f.Visible)) And DateTime.Now < fin_fermeture
+            Thread.Sleep(50)
+        End While
+        Thread.Sleep(300)
         FermerBoites()
     End Sub
 
